@@ -7,9 +7,6 @@ Imports System.IO
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    Public Const SM_CXFRAME As Integer = 32
-    Public Const SM_CYFRAME As Integer = 33
-
     ''' <summary>
     ''' Copies the device's brightness, contrast, hue and saturation ranges and values into the
     ''' Options sliders. If any property access fails, On Error jumps to the exit and skips the rest
@@ -82,7 +79,7 @@ INITOPTION2_EXIT:
 
         ' This file is relative to the working directory, not the executable's folder. It must
         ' match the path Form1_Load reads from.
-        sAAA = Environment.CurrentDirectory & "\" & "Criteria.ini"
+        sAAA = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Criteria.ini"
         Dim objW_t As System.IO.StreamWriter
         objW_t = My.Computer.FileSystem.OpenTextFileWriter(sAAA, False)
         ' Writes exactly 59 lines (indices 0 to 58) in the same order Form1_Load reads them.
@@ -140,7 +137,7 @@ INITOPTION2_EXIT:
             ReportType = VB.Val(tempText)
         End If
 
-        filepath0 = Environment.CurrentDirectory & "\" & "ConnectorView.exe"
+        filepath0 = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "ConnectorView.exe"
         fvi = My.Computer.FileSystem.GetFileInfo(filepath0)
 
         ' The creation time of ConnectorView.exe acts as an install stamp. When it differs from
@@ -205,8 +202,8 @@ INITOPTION2_EXIT:
         Calib = 0
         formLoad = False
 
-        fileName0 = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\" & "IMAGE0000.bmp"
-        filePath = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\ConnectorView\"
+        fileName0 = My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar & "IMAGE0000.bmp"
+        filePath = My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar & "ConnectorView" & IO.Path.DirectorySeparatorChar
         Options.BrightnessSlider1.Enabled = True
         Options.ContrastSlider1.Enabled = True
 
@@ -275,10 +272,10 @@ INITOPTION2_EXIT:
             End If
         Else
 
-            If (Not Directory.Exists(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\ConnectorView\")) Then
-                VB.MkDir(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\ConnectorView\")
+            If (Not Directory.Exists(My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar & "ConnectorView" & IO.Path.DirectorySeparatorChar)) Then
+                VB.MkDir(My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar & "ConnectorView" & IO.Path.DirectorySeparatorChar)
             End If
-            filePath = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\ConnectorView\"
+            filePath = My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar & "ConnectorView" & IO.Path.DirectorySeparatorChar
         End If
 
         ' Reads the four digits before a four-character extension. For example, "IMAGE0000.bmp"
@@ -299,7 +296,7 @@ INITOPTION2_EXIT:
         End If
 
         Options.txtBase.Text = fileBase
-        path1 = Split(fileName0, "\")
+        path1 = Split(fileName0, IO.Path.DirectorySeparatorChar)
         fileName_noPath = path1(path1.length - 1)
         ' Strips the 4 digits and the 4-character extension, so "IMAGE0000.bmp" becomes "IMAGE".
         ' The name must be at least 8 characters long, or Left gets a negative length and throws.
@@ -405,7 +402,7 @@ INITOPTION2_EXIT:
 
             ' FileMode.Open requires Criteria.ini to already exist in the working directory. It is
             ' not created here.
-            fs1 = New FileStream(Environment.CurrentDirectory & "\" & "Criteria.ini", FileMode.Open, FileAccess.Read)
+            fs1 = New FileStream(Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Criteria.ini", FileMode.Open, FileAccess.Read)
             Dim objReader As New StreamReader(fs1)
 
             For j = 0 To 58
@@ -434,12 +431,12 @@ INITOPTION2_EXIT:
 
 
             ' Killsnap runs before Snap.exe is started.
-            lTime = Timer
+            lTime = DateAndTime.Timer
             Killsnap()
 
             If Not bCMOS Then
                 Try
-                    myProcess.StartInfo.FileName = Environment.CurrentDirectory & "\" & "Snap.exe"
+                    myProcess.StartInfo.FileName = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Snap.exe"
                     myProcess.Start()
 
                 Catch ex As Exception

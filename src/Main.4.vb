@@ -58,10 +58,10 @@ Partial Public Class Main
 
         Dim fileName_Path As String
         ' filePath may or may not end with a backslash.
-        If Strings.Right(filePath, 1) = "\" Then
+        If Strings.Right(filePath, 1) = IO.Path.DirectorySeparatorChar Then
             fileName_Path = filePath & fileBase & cLast & fileEXE
         Else
-            fileName_Path = filePath & "\" & fileBase & cLast & fileEXE
+            fileName_Path = filePath & IO.Path.DirectorySeparatorChar & fileBase & cLast & fileEXE
         End If
 
         If Not IO.Directory.Exists(filePath) Then
@@ -125,7 +125,7 @@ Partial Public Class Main
                         fileName_Path = .FileName
                         fileType = .FilterIndex - 1
 
-                        fName = Split(.FileName, "\", , CompareMethod.Binary)
+                        fName = Split(.FileName, IO.Path.DirectorySeparatorChar, , CompareMethod.Binary)
                         Me.fileName_noPath = fName(fName.length - 1)
 
                         filePath = Strings.Left(fileName_Path, Len(fileName_Path) - Len(Me.fileName_noPath))
@@ -189,7 +189,7 @@ Partial Public Class Main
                 fileName_noPath = "Failed to locate the test zone!"
                 PictureBox1.Image = Image.FromHbitmap(HDL)
                 ToolStripStatusLabel1.Text = "Last saved image: " & Me.fileName0
-                Timer1.Enabled = True : bPBar = False : lTime = Timer : pMax = 0 : PBar1.Minimum = 80
+                Timer1.Enabled = True : bPBar = False : lTime = DateAndTime.Timer : pMax = 0 : PBar1.Minimum = 80
                 Exit Sub
             End Try
 
@@ -237,7 +237,7 @@ Partial Public Class Main
             AxVideoCap1.Contrast.Value = d122
             ' Resets the focus bar state so its peak is rebuilt from fresh frames after the
             ' analysis.
-            Timer1.Enabled = True : bPBar = False : lTime = Timer : pMax = 0 : PBar1.Minimum = 80
+            Timer1.Enabled = True : bPBar = False : lTime = DateAndTime.Timer : pMax = 0 : PBar1.Minimum = 80
         Else
             oImage.Save(fileName_Path, GetImageFormat)
         End If
@@ -275,10 +275,10 @@ Partial Public Class Main
             cLast = "0001"
             fileBase0 = fileBase
         End If
-        If Strings.Right(filePath, 1) = "\" Then
+        If Strings.Right(filePath, 1) = IO.Path.DirectorySeparatorChar Then
             fileName = filePath & fileBase & cLast & fileEXE
         Else
-            fileName = filePath & "\" & fileBase & cLast & fileEXE
+            fileName = filePath & IO.Path.DirectorySeparatorChar & fileBase & cLast & fileEXE
         End If
         If Not IO.Directory.Exists(filePath) Then
             Dim folderMessage As String = "The folder '" & filePath & "' no longer exists. Please select a new folder to save the captured images."
@@ -329,7 +329,7 @@ Partial Public Class Main
                         fileName = .FileName
                         fileType = .FilterIndex - 1
 
-                        fName = Split(.FileName, "\", , CompareMethod.Binary)
+                        fName = Split(.FileName, IO.Path.DirectorySeparatorChar, , CompareMethod.Binary)
                         Me.fileName_noPath = fName(fName.length - 1)
 
                         filePath = Strings.Left(fileName, Len(fileName) - Len(Me.fileName_noPath))
@@ -368,7 +368,7 @@ Partial Public Class Main
             End If
             Timer1.Enabled = True
             bPBar = False
-            lTime = Timer
+            lTime = DateAndTime.Timer
             pMax = 0
             PBar1.Minimum = 80
         End If
@@ -493,7 +493,7 @@ Partial Public Class Main
 
             End If
             DeleteObject(HDL)
-            bPBar = False : lTime = Timer : pMax = 0 : PBar1.Minimum = 80
+            bPBar = False : lTime = DateAndTime.Timer : pMax = 0 : PBar1.Minimum = 80
         Else
             HDL = AxVideoCap1.SnapShot2HBITMAP
             PictureBox1.Image = Image.FromHbitmap(HDL)
@@ -539,7 +539,7 @@ Partial Public Class Main
     Private Sub TestFocus()
         Dim SLast, SSTotal As Single
         Dim Mon As Integer, RR As Integer, cc As Integer, bLast As Integer, i0 As Integer, nMon As Long, R00 As Integer
-        Dim b2 As Bitmap, LL As Boolean, I1 As Integer
+        Dim b2 As Bitmap, LL As Boolean, I1 As Long
         Try
             I1 = AxVideoCap1.SnapShot2HBITMAP
             ' A handle of zero or less means no snapshot was taken, and the frame is skipped.

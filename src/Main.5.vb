@@ -3,8 +3,6 @@ Option Explicit On
 Partial Public Class Main
 	Inherits System.Windows.Forms.Form
 
-    Public Const SM_CXFRAME As Integer = 32
-    Public Const SM_CYFRAME As Integer = 33
 #Region "Control Declares"
 
 	Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
@@ -128,7 +126,7 @@ Partial Public Class Main
                 Catch eX As Exception
                 End Try
                 Try
-                    myProcess.StartInfo.FileName = Environment.CurrentDirectory & "\Snap.exe"
+                    myProcess.StartInfo.FileName = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Snap.exe"
                     myProcess.Start()
                 Catch eX As Exception
                 End Try
@@ -150,8 +148,8 @@ Partial Public Class Main
 		Dim s As String
 		' This avoids a doubled backslash when the folder is a drive root. If the file cannot be
 		' loaded, On Error Resume Next leaves the previous images shown.
-		If Not (Microsoft.VisualBasic.Right(FileListBox1.Path, 1) = "\") Then
-			s = FileListBox1.Path & "\" & FileListBox1.FileName
+		If Not (Microsoft.VisualBasic.Right(FileListBox1.Path, 1) = IO.Path.DirectorySeparatorChar) Then
+			s = FileListBox1.Path & IO.Path.DirectorySeparatorChar & FileListBox1.FileName
 		Else
 			s = FileListBox1.Path & FileListBox1.FileName
 		End If

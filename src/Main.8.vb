@@ -624,7 +624,7 @@ Partial Public Class Main
 
         ' A missing summary file starts as a copy of Template.txt from the current working
         ' directory, so the template's contents come before the appended lines.
-        Dim sCopy As String = System.Environment.CurrentDirectory & "\" & "Template.txt"
+        Dim sCopy As String = System.Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Template.txt"
 
         If Not System.IO.File.Exists(sumFile) Then
             System.IO.File.Copy(sCopy, sumFile)
@@ -649,9 +649,9 @@ Partial Public Class Main
         If Not System.IO.File.Exists(sumFile) Then
             Dim sCopy As String
             If ReportType = 1 Then
-                sCopy = System.Environment.CurrentDirectory & "\" & "Template.xls"
+                sCopy = System.Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Template.xls"
             Else
-                sCopy = System.Environment.CurrentDirectory & "\" & "Template.txt"
+                sCopy = System.Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Template.txt"
             End If
 
             System.IO.File.Copy(sCopy, sumFile)

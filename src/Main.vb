@@ -183,7 +183,7 @@ Partial Public Class Main
     Public Declare Function SetWindowText Lib "user32" Alias "SetWindowTextA" (ByVal hWnd As Long, ByVal lpString As String) As Long
 
     ' delete graphic object
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Int32) As Int32
+    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Long) As Int32
 
     'added for optimizing particle measurement
     Public bAna As Boolean 'measurement flag
@@ -236,7 +236,7 @@ Partial Public Class Main
 
     Private AfterBmp As System.Drawing.Bitmap
 
-    Private HDL As Int32
+    Private HDL As Long
 
     Private pCount As Int32 'number of particles identified
     Public bCount As Boolean

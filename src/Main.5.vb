@@ -140,6 +140,7 @@ Partial Public Class Main
                 InitOption1()
                 InitOption2()
             End If
+            If Not PictureBox1.Visible Then TestFocus()
         End If
     End Sub
 

@@ -313,8 +313,7 @@ Partial Public Class Main
                         End If
                     Else ' if Defect
                         ' Defects between 1 and 2 are counted in BSD(0) but not flagged, so they
-                        ' are drawn blue. A diameter of exactly 5.0 passes both of the tests below
-                        ' and is counted in both BSD(2) and BSD(3).
+                        ' are drawn blue. A diameter of exactly 5.0 counts in BSD(2) only.
                         If aL2 > 1 And aL2 < 2 Then
                             BSD(0) = BSD(0) + 1
                         End If
@@ -322,7 +321,7 @@ Partial Public Class Main
                             BSD(2) = BSD(2) + 1
                             iZSD(xIndex, 3) = 1
                         End If
-                        If aL2 >= 5 Then
+                        If aL2 > 5 Then
                             BSD(3) = BSD(3) + 1
                             iZSD(xIndex, 3) = 1
                         End If

@@ -26,28 +26,40 @@ Friend Module Harness
     ''' A fresh start of the program: no settings left from another start (unless keepSettings),
     ''' the shipped Criteria.ini and templates in a new working folder, the given devices and frame.
     ''' </summary>
-    Public Sub Start(ByVal devices As String, ByVal frame As Bitmap, Optional ByVal keepSettings As Boolean = False)
-        If Forms.Main IsNot Nothing AndAlso Forms.Main.Visible Then Close()
-        If Not keepSettings Then
-            Work = Path.Combine(Path.GetTempPath(), "cv" & Guid.NewGuid().ToString("N"))
-            Directory.CreateDirectory(Work)
-            For Each f In New String() {"Criteria.ini", "Template.txt", "Template.xls", "ConnectorView.exe"}
-                File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, f), Path.Combine(Work, f))
-            Next
-            For Each section In New String() {"LVIC", "Tele"}
-                Try
-                    DeleteSetting(section)
-                Catch ex As Exception
-                End Try
-            Next
-            SaveSetting("LVIC", "PARAS", "FilePath", Path.Combine(Work, "images") & Path.DirectorySeparatorChar)
-        End If
+    Public Sub Start(ByVal devices As String, ByVal frame As Bitmap, Optional ByVal fresh As Boolean = True)
+        If Forms.Main.Visible Then Close()
+        If fresh Then Harness.Fresh()
         Environment.CurrentDirectory = Work
         Environment.SetEnvironmentVariable("VIDEOCAP_DEVICES", devices)
         SetFrame(frame)
         Main.Show()
         Pump(100)
     End Sub
+
+    ''' <summary>
+    ''' A new working folder with the shipped Criteria.ini and templates, and a profile with no
+    ''' settings left from another start but the images folder inside the working folder.
+    ''' </summary>
+    Public Sub Fresh()
+        Work = Path.Combine(Path.GetTempPath(), "cv" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Work)
+        For Each f In New String() {"Criteria.ini", "Template.txt", "Template.xls", "ConnectorView.exe"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, f), Path.Combine(Work, f))
+        Next
+        For Each section In New String() {"LVIC", "Tele"}
+            Try
+                DeleteSetting(section)
+            Catch ex As Exception
+            End Try
+        Next
+        SaveSetting("LVIC", "PARAS", "FilePath", Images & Path.DirectorySeparatorChar)
+    End Sub
+
+    Public ReadOnly Property Images() As String
+        Get
+            Return Path.Combine(Work, "images")
+        End Get
+    End Property
 
     ''' <summary>
     ''' Makes the picture the stand-in camera's scene.
@@ -66,10 +78,11 @@ Friend Module Harness
     ''' Closes the main window the way its close box does (settings and Criteria.ini are written).
     ''' </summary>
     Public Sub Close()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f IsNot Forms.Main Then f.Dispose()
-        Next
         Forms.Main.Close()
+        Forms.Options = Nothing
+        Forms.Form6 = Nothing
+        Forms.fmCri = Nothing
+        Forms.About = Nothing
         Pump(50)
     End Sub
 
@@ -142,4 +155,34 @@ Friend Module Harness
         Main.CaptureOrFreezeToolStripMenuItem.PerformClick()
         Pump(100)
     End Sub
+
+    ''' <summary>
+    ''' Raises a control's protected event method, e.g. OnMouseDown, as a user's action does.
+    ''' </summary>
+    Public Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {e})
+    End Sub
+
+    Public Function Mouse(ByVal x As Integer, ByVal y As Integer) As MouseEventArgs
+        Return New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+    End Function
+
+    ''' <summary>
+    ''' Stripes across the focus window of TestFocus (columns 320-330, rows 150-300): sharp steps,
+    ''' or the same steps spread over three rows.
+    ''' </summary>
+    Public Function Stripes(ByVal blurred As Boolean) As Bitmap
+        Dim b As New Bitmap(640, 480, Imaging.PixelFormat.Format24bppRgb)
+        For y As Integer = 0 To 479
+            Dim v As Integer = If((y \ 8) Mod 2 = 0, 40, 220)
+            If blurred Then
+                Dim p As Integer = y Mod 8
+                If p < 3 Then v = If((y \ 8) Mod 2 = 0, 220 - 60 * (p + 1), 40 + 60 * (p + 1))
+            End If
+            For x As Integer = 300 To 350
+                b.SetPixel(x, y, Color.FromArgb(v, v, v))
+            Next
+        Next
+        Return b
+    End Function
 End Module

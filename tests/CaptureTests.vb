@@ -1,0 +1,126 @@
+Imports QUARIVIO
+
+<Collection("ui")>
+Public Class CaptureTests
+
+    Private Shared Sub Customize()
+        Main.CustomizeToolStripMenuItem.PerformClick()
+        Pump(50)
+    End Sub
+
+    <Fact>
+    Public Sub J4_FreezeShowsStill_AndPressingAgainReturnsToLive()
+        Start(Probe, EndFace())
+        Freeze()
+        Assert.True(Main.PictureBox1.Visible)
+        Assert.Equal("Frozen image", Main.ToolStripStatusLabel1.Text)
+        Freeze()
+        Assert.False(Main.PictureBox1.Visible)
+        Assert.Equal("Live image", Main.ToolStripStatusLabel1.Text)
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub J6_CaptureSavesNextNumber_AfterLastSavedImage()
+        Fresh()
+        Directory.CreateDirectory(Images)
+        SaveSetting("LVIC", "PARAS", "Path", Path.Combine(Images, "CON0007.bmp"))
+        Start(Probe, EndFace(), fresh:=False)
+        Assert.StartsWith("Last saved image:", Main.ToolStripStatusLabel1.Text)
+        Customize()
+        Dim saved = Path.Combine(Images, "CON0008.bmp")
+        Assert.True(File.Exists(saved))
+        Using b As New Bitmap(saved)
+            Assert.Equal(640, b.Width)
+        End Using
+        Assert.Equal(saved, Main.fileName0)
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub NewBaseName_StartsAt0001_InTheChosenType()
+        Fresh()
+        SaveSetting("LVIC", "PARAS", "Path", Path.Combine(Images, "CON0007.bmp"))
+        Start(Probe, EndFace(), fresh:=False)
+        Forms.Options.Show()
+        Forms.Options.txtBase.Text = "FIB"
+        Forms.Options.RadioButton3.PerformClick()
+        Customize()
+        Assert.True(File.Exists(Path.Combine(Images, "FIB0001.png")))
+        Customize()
+        Assert.True(File.Exists(Path.Combine(Images, "FIB0002.png")))
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub ExistingFile_IsReplacedOnlyAfterAsking()
+        Fresh()
+        Directory.CreateDirectory(Images)
+        File.WriteAllText(Path.Combine(Images, "CON0001.bmp"), "old")
+        Start(Probe, EndFace(), fresh:=False)
+        Dim seen = Answer(DialogResult.Yes)
+        Customize()
+        Assert.Equal(1, seen.Count)
+        Assert.NotEqual(3L, New FileInfo(Path.Combine(Images, "CON0001.bmp")).Length)
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub J7_AnalysedCapture_AppendsSummaryLineToCopyOfTemplate()
+        Start(Probe, EndFace())
+        AnalyseOn()
+        Customize()
+        Dim lines = File.ReadAllLines(Main.sumFile)
+        Assert.Equal(File.ReadAllLines(Path.Combine(Work, "Template.txt"))(0), lines(0))
+        Dim cols = lines(1).Split(","c)
+        Assert.Equal(16, cols.Length)
+        Assert.Equal({"CON0001.bmp", "PASS", "SM"}, {cols(0), cols(2), cols(3)})
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub J7_OpenSummary_StartsItAsCopyOfTemplate()
+        Start(Probe, EndFace())
+        Try
+            Main.OpenAnalysisSuToolStripMenuItem.PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' No program here opens a .txt file.
+        End Try
+        Assert.Equal(File.ReadAllText(Path.Combine(Work, "Template.txt")), File.ReadAllText(Main.sumFile))
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub J10_ImageExplorer_ListsImages_AndShowsTheSelectedOne()
+        Start(Probe, EndFace())
+        Customize()
+        Customize()
+        Main.ImageExplorerOffToolStripMenuItem.PerformClick()
+        Pump(300)
+        Assert.Equal(140, Main.GroupBox1.Width)
+        Assert.Equal({"CON0001.bmp", "CON0002.bmp"}, Main.FileListBox1.Items.Cast(Of String).ToArray())
+        Main.FileListBox1.SelectedItem = "CON0001.bmp"
+        Assert.EndsWith("CON0001.bmp", Main.ToolStripStatusLabel1.Text)
+        Assert.NotNull(Main.PictureBox2.Image)
+        Raise(Main.PictureBox2, "OnClick", EventArgs.Empty)
+        Assert.Equal(PictureBoxSizeMode.Zoom, Main.PictureBox1.SizeMode)
+        Assert.True(Main.PictureBox1.Visible)
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub J20_ProbeButton_FreezesOnNextTick_AndAdapterRemovalAsks()
+        Start(Probe, EndFace())
+        SaveSetting("Tele", "Paras", "Snap", "1")
+        Pump(500)
+        Assert.Equal("Frozen image", Main.ToolStripStatusLabel1.Text)
+        Assert.Equal("0", GetSetting("Tele", "Paras", "Snap"))
+        Dim seen = Answer(DialogResult.No)
+        SaveSetting("Tele", "Paras", "Snap", "2")
+        Pump(1800)
+        Assert.Equal(1, seen.Count)
+        Assert.True(Main.Visible)
+        Assert.Equal(Probe, Forms.Options.lbVideoDevice.Text)
+        Close()
+    End Sub
+End Class

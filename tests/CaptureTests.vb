@@ -60,7 +60,7 @@ Public Class CaptureTests
         Start(Probe, EndFace(), fresh:=False)
         Dim seen = Answer(DialogResult.Yes)
         Customize()
-        Assert.Equal(1, seen.Count)
+        Assert.Contains("already exists", seen(0))
         Assert.NotEqual(3L, New FileInfo(Path.Combine(Images, "CON0001.bmp")).Length)
         Close()
     End Sub
@@ -118,7 +118,7 @@ Public Class CaptureTests
         Dim seen = Answer(DialogResult.No)
         SaveSetting("Tele", "Paras", "Snap", "2")
         Pump(1800)
-        Assert.Equal(1, seen.Count)
+        Assert.Contains("has been removed", seen(0))
         Assert.True(Main.Visible)
         Assert.Equal(Probe, Forms.Options.lbVideoDevice.Text)
         Close()

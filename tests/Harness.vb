@@ -98,14 +98,17 @@ Friend Module Harness
     ''' Answers the next modal dialog (a message box or a file dialog) with the given result and
     ''' returns a list that receives its text.
     ''' </summary>
-    Public Function Answer(ByVal result As DialogResult) As List(Of String)
+    Public Function Answer(ByVal result As DialogResult, Optional ByVal before As Action(Of Form) = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If f.Modal Then
                                        t.Stop()
-                                       seen.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                       ' Mono's message box draws its text from a field.
+                                       Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                       seen.Add(f.Text & ": " & If(text Is Nothing, "", text.GetValue(f)))
+                                       If before IsNot Nothing Then before(f)
                                        f.DialogResult = result
                                        Exit For
                                    End If
@@ -160,7 +163,7 @@ Friend Module Harness
     ''' Raises a control's protected event method, e.g. OnMouseDown, as a user's action does.
     ''' </summary>
     Public Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {e})
+        c.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {e})
     End Sub
 
     Public Function Mouse(ByVal x As Integer, ByVal y As Integer) As MouseEventArgs

@@ -19,7 +19,7 @@ Public Class StartupTests
     Public Sub J2_StartWithoutSupportedProbe_SaysSoAndDisablesMenus()
         Dim seen = Answer(DialogResult.OK)
         Start("Some Webcam", EndFace())
-        Assert.Equal(1, seen.Count)
+        Assert.Contains("No Obralia video probe was found", seen(0))
         Assert.StartsWith("Obralia video probe is not connected", Main.ToolStripStatusLabel1.Text)
         Assert.False(Main.OptionsToolStripMenuItem.Enabled)
         Assert.False(Main.CustomizeToolStripMenuItem.Enabled)

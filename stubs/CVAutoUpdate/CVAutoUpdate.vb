@@ -25,7 +25,7 @@ Namespace CVAutoUpdate
             If Not String.IsNullOrEmpty(other) Then site = other
             If Not site.EndsWith("/") Then site = site & "/"
 
-            Dim current As Version = Assembly.GetEntryAssembly().GetName().Version
+            Dim current As Version = Assembly.GetCallingAssembly().GetName().Version
             Dim published As Version, installer As String
             Try
                 Using client As New WebClient()

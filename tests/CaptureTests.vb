@@ -123,4 +123,17 @@ Public Class CaptureTests
         Assert.Equal(Probe, Forms.Options.lbVideoDevice.Text)
         Close()
     End Sub
+    <Fact>
+    Public Sub J11_SetImageFolder_ListsTheChosenFolder()
+        Start(Probe, EndFace())
+        Dim other = Path.Combine(Work, "other")
+        Directory.CreateDirectory(other)
+        File.WriteAllText(Path.Combine(other, "X0001.png"), "")
+        Main.filePath = other
+        Answer(DialogResult.OK)
+        Main.SetImageFolderToolStripMenuItem.PerformClick()
+        Assert.Equal(other, Main.FileListBox1.Path)
+        Assert.Equal({"X0001.png"}, Main.FileListBox1.Items.Cast(Of String).ToArray())
+        Close()
+    End Sub
 End Class

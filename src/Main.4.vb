@@ -204,10 +204,13 @@ Partial Public Class Main
 
                 Form6.Show() : bForm6 = True
                 CloseAnaToolStripMenuItem.Enabled = True
-                Form6.DrawToBitmap(ImageImg, New Rectangle(0, 0, intWidth, intHeight))
-                ' The whole window, borders included, was drawn above, and the client area is cut
-                ' out of it. diffX and diffY are the border offsets. For example, a client origin
-                ' 8 px right of and 31 px below the window corner copies from (8, 31).
+                ' The report is brought to the front and painted, and the window as shown, borders
+                ' included, is copied from the screen (the part of it on the screen). The client
+                ' area is cut out of it. diffX and diffY are the border offsets. For example, a
+                ' client origin 8 px right of and 31 px below the window corner copies from (8, 31).
+                Form6.BringToFront() : Application.DoEvents() : Form6.Refresh()
+                Dim shown As Rectangle = Rectangle.Intersect(Form6.Bounds, Screen.FromControl(Form6).Bounds)
+                Graphics.FromImage(ImageImg).CopyFromScreen(shown.Location, shown.Location - New Size(Form6.Location), shown.Size)
                 intWidth = Form6.ClientSize.Width
                 intHeight = Form6.ClientSize.Height
                 Dim bitmap1 As New Bitmap(intWidth, intHeight)

@@ -416,14 +416,14 @@ Partial Public Class Main
                 End If
                 Form6.TTime.Text = Format(Now, "G")
                 If MMode = 1 Then
-                    Form6.IB1.Text = "cratches (width ≤ 5µm)"
-                    Form6.IB2.Text = "cratches (width > 5µm)"
+                    Form6.IB1.Text = "Scratches (width ≤ 5µm)"
+                    Form6.IB2.Text = "Scratches (width > 5µm)"
                     Form6.ZoneA.Text = "Zone A (0-65µm) "
                     Form6.ZoneB.Text = "Zone B (65-120µm)"
                     Form6.Mode.Text = "Fiber Type: Multi-Mode"
                 Else
-                    Form6.IB1.Text = "cratches (width ≤ 3µm)"
-                    Form6.IB2.Text = "cratches (width > 3µm)"
+                    Form6.IB1.Text = "Scratches (width ≤ 3µm)"
+                    Form6.IB2.Text = "Scratches (width > 3µm)"
                     Form6.ZoneA.Text = "Zone A (0-25µm) "
                     Form6.ZoneB.Text = "Zone B (25-120µm)"
                     Form6.Mode.Text = "Fiber Type: Single Mode"

@@ -103,19 +103,19 @@ Partial Public Class Main
         Next iXadj
     End Function
     ''' <summary>
-    ''' While calibrating with the button held, the mouse point is scaled to 640-pixel image units
-    ''' and becomes the zone centre. Axes are swapped: e.Y goes to the row (xc) and e.X to the
-    ''' column (yc). A 768-wide box scales by 0.8333, so e.X = 384 gives column 320.
+    ''' The mouse point is scaled to 640-pixel image units. While calibrating with the button held
+    ''' it becomes the zone centre; otherwise it looks up the defect under the mouse. Axes are
+    ''' swapped: e.Y goes to the row (xc) and e.X to the column (yc). A 768-wide box scales by
+    ''' 0.8333, so e.X = 384 gives column 320.
     ''' </summary>
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         Dim Xc1, Yc1 As Single
         Dim k As Integer
         Dim kZ, BB As String
+        Xc1 = 640 / PictureBox1.Width
+        Yc1 = Xc1 * e.X
+        Xc1 = Xc1 * e.Y
         If GLB.bCali And bMouse Then
-            Xc1 = 640 / PictureBox1.Width
-            Yc1 = Xc1 * e.X
-            Xc1 = Xc1 * e.Y
-
             xc = Xc1
             yc = Yc1
             DrawCir()
@@ -527,9 +527,9 @@ Partial Public Class Main
     End Sub
 
     Private Sub btnUp_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnUp.MouseDown
-        ' Steps one pixel every 50 ms, but only if bMove is already True on entry. The MouseUp
-        ' handler, reached through sleep and DoEvents, clears it. The Click handler still adds one
-        ' more step after release.
+        ' Steps one pixel every 50 ms until the MouseUp handler, reached through sleep and
+        ' DoEvents, clears bMove. The Click handler still adds one more step after release.
+        bMove = True
         While bMove
 
             xc = xc - 1
@@ -550,6 +550,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub btnDown_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnDown.MouseDown
+        bMove = True
         While bMove
 
             xc = xc + 1
@@ -570,6 +571,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub btnLeft_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnLeft.MouseDown
+        bMove = True
         While bMove
             yc = yc - 1
 
@@ -589,6 +591,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub btnRight_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnRight.MouseDown
+        bMove = True
         While bMove
             yc = yc + 1
 

@@ -30,6 +30,10 @@ Public Class AnalysisTests
             Assert.Equal(Color.FromArgb(255, 0, 0), b.GetPixel(331, 237))
             Assert.Contains(Enumerable.Range(530, 100).Select(Function(x) b.GetPixel(x, 30)), Function(c) c.R > 200 And c.G < 60)
         End Using
+        ' The mouse over the defect shows its size and zone.
+        Dim scale As Double = 640 / Main.PictureBox1.Width
+        Raise(Main.PictureBox1, "OnMouseMove", Mouse(Math.Round(332 / scale), Math.Round(238 / scale)))
+        Assert.Equal("Diameter=1.8µm Width=1µm Zone=A", Main.ToolStripStatusLabel1.Text)
         Close()
     End Sub
 
@@ -142,6 +146,7 @@ Public Class AnalysisTests
         Freeze()
         Assert.Equal(verdict, Forms.Form6.PF.Text)
         Assert.Equal(If(mode = 1, "Fiber Type: Multi-Mode", "Fiber Type: Single Mode"), Forms.Form6.Mode.Text)
+        Assert.Equal(If(mode = 1, "Scratches (width > 5µm)", "Scratches (width > 3µm)"), Forms.Form6.IB2.Text)
         Close()
     End Sub
 

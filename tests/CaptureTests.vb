@@ -66,15 +66,36 @@ Public Class CaptureTests
     End Sub
 
     <Fact>
-    Public Sub J7_AnalysedCapture_AppendsSummaryLineToCopyOfTemplate()
+    Public Sub J7_AnalysedCaptures_AppendSummaryLinesToCopyOfTemplate()
         Start(Probe, EndFace())
         AnalyseOn()
+        Customize()
         Customize()
         Dim lines = File.ReadAllLines(Main.sumFile)
         Assert.Equal(File.ReadAllLines(Path.Combine(Work, "Template.txt"))(0), lines(0))
         Dim cols = lines(1).Split(","c)
         Assert.Equal(16, cols.Length)
         Assert.Equal({"CON0001.bmp", "PASS", "SM"}, {cols(0), cols(2), cols(3)})
+        ' Each line names its own image, and the explorer selects the newest.
+        Assert.StartsWith("CON0002.bmp,", lines(2))
+        Assert.Equal("CON0002.bmp", Main.FileListBox1.SelectedItem)
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub J6_AnalysedCaptureWithReport_SavesTheReportAsShown()
+        Start(Probe, WithSpot(EndFace(), 331, 237, 3, 3))
+        AnalyseOn()
+        Customize()
+        Dim f6 = Forms.Form6
+        Using b As New Bitmap(Path.Combine(Images, "CON0001.bmp"))
+            Assert.Equal(f6.ClientSize, b.Size)
+            ' The fibre's grey in the picture, and the red FAIL in the verdict table.
+            Dim p = f6.PF.Parent.PointToScreen(f6.PF.Location) - New Size(f6.PointToScreen(Point.Empty))
+            Dim pixels = Function(r As Rectangle) Enumerable.Range(r.Left, r.Width).SelectMany(Function(x) Enumerable.Range(r.Top, r.Height).Select(Function(y) b.GetPixel(x, y)))
+            Assert.Contains(pixels(New Rectangle(f6.PictureBox1.Width \ 2, f6.PictureBox1.Height \ 2 - 40, 1, 20)), Function(c) c.R = c.G And c.R < 130)
+            Assert.Contains(pixels(New Rectangle(p, f6.PF.Size)), Function(c) c.R > 200 And c.G < 60)
+        End Using
         Close()
     End Sub
 
@@ -99,6 +120,8 @@ Public Class CaptureTests
         Pump(300)
         Assert.Equal(140, Main.GroupBox1.Width)
         Assert.Equal({"CON0001.bmp", "CON0002.bmp"}, Main.FileListBox1.Items.Cast(Of String).ToArray())
+        ' The thumbnail lies under the list, inside the group box.
+        Assert.InRange(Main.PictureBox2.Top, Main.FileListBox1.Bottom, Main.GroupBox1.Height - Main.PictureBox2.Height)
         Main.FileListBox1.SelectedItem = "CON0001.bmp"
         Assert.EndsWith("CON0001.bmp", Main.ToolStripStatusLabel1.Text)
         Assert.NotNull(Main.PictureBox2.Image)

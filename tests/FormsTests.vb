@@ -42,6 +42,10 @@ Public Class FormsTests
         Main.btnUp.PerformClick()
         Assert.Equal(size + 2, Main.Zsize)
         Assert.Equal(x - 1, Main.xc)
+        Dim y = Main.yc
+        ReleaseAfter(Main.btnRight, 300)
+        Raise(Main.btnRight, "OnMouseDown", Mouse(1, 1))
+        Assert.True(Main.yc > y + 2)
         Main.btnRing.PerformClick()
         Assert.Equal("Ring", Main.btnRing.Text)
         Raise(Main.PictureBox1, "OnMouseDown", Mouse(100, 100))
@@ -119,7 +123,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub J18_CheckForUpdate_SameVersionKeepsRunning_NewerIsOffered()
+    Public Sub J18_CheckForUpdate_SameVersionKeepsRunning_NewerIsInstalledAndEnds()
         Start(Probe, EndFace())
         Dim site = Path.Combine(Work, "site")
         Directory.CreateDirectory(site)
@@ -133,7 +137,24 @@ Public Class FormsTests
         Main.CheckForUpdateToolStripMenuItem.PerformClick()
         Assert.Contains("99.0", seen(0))
         Assert.False(Main.IsDisposed)
+        ' Yes starts the downloaded installer with the program's command line and ends the program.
+        Dim ran = Path.Combine(Work, "ran.txt"), installer = "setup" & Guid.NewGuid().ToString("N") & ".sh"
+        File.WriteAllText(Path.Combine(site, "version.txt"), "99.0" & vbLf & installer)
+        File.WriteAllText(Path.Combine(site, installer), "#!/bin/sh" & vbLf & "echo ""ran $*"" > '" & ran & "'" & vbLf)
+        Dim program = Main
+        ' Yes to the offer, and to any other box, such as one saying it could not be installed.
+        Dim yes As New Timer With {.Interval = 50}
+        AddHandler yes.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.Yes)
+        yes.Start()
+        program.CheckForUpdateToolStripMenuItem.PerformClick()
+        yes.Stop()
         Environment.SetEnvironmentVariable("CVAUTOUPDATE_SITE", Nothing)
+        Assert.True(program.IsDisposed)
+        For i As Integer = 1 To 50
+            If File.Exists(ran) Then Exit For
+            Pump(100)
+        Next
+        Assert.Equal(("ran " & program.CommandLine).Trim(), File.ReadAllText(ran).Trim())
         Close()
     End Sub
 

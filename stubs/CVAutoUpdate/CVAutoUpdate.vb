@@ -51,6 +51,8 @@ Namespace CVAutoUpdate
                 Using client As New WebClient()
                     client.DownloadFile(site & installer, target)
                 End Using
+                ' A downloaded file comes without the execute permission that starting it needs here.
+                Process.Start("chmod", "+x """ & target & """").WaitForExit()
                 Process.Start(target, commandLine)
             Catch ex As Exception
                 MessageBox.Show("The update could not be installed:" & vbCrLf & ex.Message, title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -14,6 +14,7 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 
         Private folder As String = ""
         Private patterns As String = "*.*"
+        Private reading As Boolean
 
         ''' <summary>
         ''' The folder whose files are listed; setting it reads the folder.
@@ -52,7 +53,8 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Property
 
         ''' <summary>
-        ''' Reads the folder again, keeping the selected name where the file is still there.
+        ''' Reads the folder again, keeping the selected name where the file is still there. As in
+        ''' VB6, re-reading raises no SelectedIndexChanged: only a new selection does.
         ''' </summary>
         Public Overrides Sub Refresh()
             Dim selected As Object = SelectedItem
@@ -67,11 +69,17 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             End If
             names.Sort(StringComparer.OrdinalIgnoreCase)
             BeginUpdate()
+            reading = True
             Items.Clear()
             Items.AddRange(names.ToArray())
             If selected IsNot Nothing AndAlso Items.Contains(selected) Then SelectedItem = selected
+            reading = False
             EndUpdate()
             MyBase.Refresh()
+        End Sub
+
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            If Not reading Then MyBase.OnSelectedIndexChanged(e)
         End Sub
     End Class
 End Namespace

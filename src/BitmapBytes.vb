@@ -18,13 +18,15 @@ Public Class BitmapBytes
 
     Public Sub New(ByVal bm As Bitmap)
 
+        ' The arrays hold 640 x 480 pixels, so another size stops here and the caller's error
+        ' handling takes over.
         If (bm.Width <> 640) Or (bm.Height <> 480) Then
             MsgBox("Error: Wrong size of image!")
+            Throw New ArgumentException("Wrong size of image")
         End If
 
-        If (bm.PixelFormat.ToString = "Format8bppIndexed") Or (bm.PixelFormat.ToString = "Format24bppRgb") Then
-            MyBmp = bm
-        End If
+        ' Any format other than 8-bit indexed is locked as 24-bit RGB.
+        MyBmp = bm
 
     End Sub
 
@@ -35,8 +37,8 @@ Public Class BitmapBytes
 
         Dim NumBytes As Integer
 
-        ' Pixels are read from the picture box image, not from the bitmap passed to New.
-        Dim temp As New Bitmap(Main.PictureBox1.Image)
+        ' Pixels are read from the bitmap passed to New, and UnlockBitmap writes them back there.
+        Dim temp As Bitmap = MyBmp
 
         Dim currentIndex As Integer
         Dim startY As Integer
@@ -159,6 +161,7 @@ Public Class BitmapBytes
 
         NumBytes = MyBmpData.Stride * MyBmpData.Height
         Marshal.Copy(ImageBytes, 0, MyBmpData.Scan0, NumBytes)
+        MyBmp.UnlockBits(MyBmpData)
         ImageBytes = Nothing
 
         ' After this, LockBitmap has no array to fill, so each instance can only be used for

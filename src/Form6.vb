@@ -10,6 +10,7 @@ Public Class Form6
         pt.Y = 10
         e.Graphics.DrawString(Main.fileName_noPath, fontspec, brushspec, pt)
         pt.Y = 450
+        fontspec.Dispose() : brushspec.Dispose() : fontText.Dispose() : brushText.Dispose()
     End Sub
 
 

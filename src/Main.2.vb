@@ -12,8 +12,8 @@ Partial Public Class Main
     Sub InitOption1()
         Dim Indx As Integer
 
-        ' Any runtime error jumps to L0 and the sub returns quietly, so later steps, including
-        ' Start, are skipped without a message.
+        ' Any runtime error jumps to L0, which shows it, so later steps, including Start, are
+        ' skipped.
         On Error GoTo L0
 
         Indx = 0
@@ -98,6 +98,7 @@ Partial Public Class Main
         AxVideoCap1.Start()
 
 L0:
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Exclamation, "ConnectorView")
     End Sub
 
 End Class

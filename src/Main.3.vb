@@ -78,16 +78,19 @@ INITOPTION2_EXIT:
         End If
 
         ' This file is relative to the working directory, not the executable's folder. It must
-        ' match the path Form1_Load reads from.
-        sAAA = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Criteria.ini"
-        Dim objW_t As System.IO.StreamWriter
-        objW_t = My.Computer.FileSystem.OpenTextFileWriter(sAAA, False)
-        ' Writes exactly 59 lines (indices 0 to 58) in the same order Form1_Load reads them.
-        ' Changing the count or order on one side shifts every criterion on the other.
-        For x = 0 To 58
-            objW_t.WriteLine(iCriteria(x))
-        Next x
-        objW_t.Close()
+        ' match the path Form1_Load reads from. It is written only when Form1_Load read it, so a
+        ' start without a probe leaves it as it was.
+        If iCriteria(0) IsNot Nothing Then
+            sAAA = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Criteria.ini"
+            Dim objW_t As System.IO.StreamWriter
+            objW_t = My.Computer.FileSystem.OpenTextFileWriter(sAAA, False)
+            ' Writes exactly 59 lines (indices 0 to 58) in the same order Form1_Load reads them.
+            ' Changing the count or order on one side shifts every criterion on the other.
+            For x = 0 To 58
+                objW_t.WriteLine(iCriteria(x))
+            Next x
+            objW_t.Close()
+        End If
 
 
         ' Any failure here is ignored, for example when Snap.exe was never started or has already
@@ -342,7 +345,7 @@ INITOPTION2_EXIT:
         Snap = True
 
         ' Without a usable probe, the menus and viewers are disabled. Criteria.ini is not read and
-        ' Snap.exe is not started, but closing still rewrites Criteria.ini from iCriteria.
+        ' Snap.exe is not started, and closing leaves Criteria.ini as it is.
         If deviceName = "Missing" Or deviceName = "MS UVC" Then
             CustomizeToolStripMenuItem.Enabled = False
             ImageExplorerOffToolStripMenuItem.Enabled = False

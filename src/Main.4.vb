@@ -29,6 +29,8 @@ Partial Public Class Main
 
             Application.DoEvents()
 
+            ' The first snapshot's handle is freed before the analysed one replaces it.
+            DeleteObject(HDL)
             HDL = AxVideoCap1.SnapShot2HBITMAP
 
             oImage = Image.FromHbitmap(HDL)
@@ -75,9 +77,12 @@ Partial Public Class Main
                 fileName_Path = IO.Path.Combine(filePath, fileBase & cLast & fileEXE)
             Else
                 ' On cancel the number is still advanced and stored in fileName0, whose last eight
-                ' characters the next capture reads.
+                ' characters the next capture reads. The camera gets back its own brightness and
+                ' contrast, and the snapshot's handle is freed.
                 cLast = Format(Val(Mid(fileName0, Len(fileName0) - 7, 4)) + 1, "0000")
-                fileName0 = filePath & fileBase & cLast & fileEXE
+                fileName0 = IO.Path.Combine(filePath, fileBase & cLast & fileEXE)
+                If Zones = 1 And b640 Then AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122
+                DeleteObject(HDL)
                 isCancel = True : Exit Sub
             End If
 
@@ -159,9 +164,14 @@ Partial Public Class Main
                         Me.fileName_noPath = ""
                         Me.fileName_noPath = Me.fileBase & cLast & Me.fileEXE
                         Me.fileName0 = Me.filePath & Me.fileName_noPath
+                        ' The image is saved under this four-digit name, which the list, the
+                        ' summary and the next number all use.
+                        fileName_Path = Me.fileName0
                     Else
                         isCancel = True
                         Timer1.Enabled = True
+                        If Zones = 1 And b640 Then AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122
+                        DeleteObject(HDL)
                         Exit Sub
                     End If
                 End With
@@ -188,6 +198,10 @@ Partial Public Class Main
             Catch ex As Exception
                 fileName_noPath = "Failed to locate the test zone!"
                 PictureBox1.Image = Image.FromHbitmap(HDL)
+                ' The image is saved unanalysed under the recorded name, and the camera's own
+                ' brightness and contrast come back.
+                oImage.Save(fileName_Path, GetImageFormat)
+                AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122 : DeleteObject(HDL)
                 ToolStripStatusLabel1.Text = "Last saved image: " & Me.fileName0
                 Timer1.Enabled = True : bPBar = False : lTime = DateAndTime.Timer : pMax = 0 : PBar1.Minimum = 80
                 Exit Sub
@@ -221,6 +235,7 @@ Partial Public Class Main
                 Dim graphics1 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bitmap1)
                 graphics1.DrawImage(ImageImg, 0, 0, New Rectangle(diffX, diffY, intWidth, intHeight), GraphicsUnit.Pixel)
                 bitmap1.Save(fileName_Path, GetImageFormat)
+                graphics1.Dispose() : bitmap1.Dispose() : ImageImg.Dispose()
             Else
 
                 PictureBox1.Image = AfterBmp
@@ -249,7 +264,9 @@ Partial Public Class Main
             PictureBox1.Visible = False
         Else
             ' Both boxes show the file as read back from disk, so a lossy format such as JPEG
-            ' shows what was stored.
+            ' shows what was stored. The images they showed are released first.
+            If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
+            PictureBox1.Image.Dispose()
             PictureBox2.Image = Image.FromFile(fileName_Path)
             PictureBox1.Image = Image.FromFile(fileName_Path)
             PictureBox1.Visible = True
@@ -294,7 +311,7 @@ Partial Public Class Main
                 fileName = IO.Path.Combine(filePath, fileBase & cLast & fileEXE)
             Else
                 cLast = Format(Val(Mid(fileName0, Len(fileName0) - 7, 4)) + 1, "0000")
-                fileName0 = filePath & fileBase & cLast & fileEXE
+                fileName0 = IO.Path.Combine(filePath, fileBase & cLast & fileEXE)
                 isCancel = True : Exit Sub
             End If
         End If
@@ -359,6 +376,7 @@ Partial Public Class Main
                         Me.fileName_noPath = ""
                         Me.fileName_noPath = Me.fileBase & cLast & Me.fileEXE
                         Me.fileName0 = Me.filePath & Me.fileName_noPath
+                        fileName = Me.fileName0
 
                     Else
                         isCancel = True
@@ -390,6 +408,8 @@ Partial Public Class Main
         PictureBox1.Image.Save(fileName, ImageFormat0)
         Me.fileName0 = fileName
         ToolStripStatusLabel1.Text = "Last saved image: " & Me.fileName0
+        If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
+        PictureBox1.Image.Dispose()
         PictureBox2.Image = Image.FromFile(fileName)
         PictureBox1.Image = Image.FromFile(fileName)
         PictureBox1.Visible = True
@@ -456,6 +476,7 @@ Partial Public Class Main
             Catch ex As Exception
                 fileName_noPath = "Failed to locate the test zone!"
                 PictureBox1.Image = Image.FromHbitmap(HDL)
+                AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122 : DeleteObject(HDL)
                 ToolStripStatusLabel1.Text = "All or part of fiber core is out of the screen."
                 Exit Sub
             End Try
@@ -518,6 +539,7 @@ Partial Public Class Main
         ' fileName_noPath is also the overlay text, which is why status words such as "Wait ..."
         ' and "Frozen" are stored in it.
         e.Graphics.DrawString(fileName_noPath, myFont, aBrush, point1)
+        myFont.Dispose() : aBrush.Dispose()
     End Sub
 
     ''' <summary>
@@ -561,7 +583,7 @@ Partial Public Class Main
             For RR = 150 To 300
                 Dim ss As Color = b2.GetPixel(cc, RR)
                 R00 = ss.R
-                If RR > 100 Then
+                If RR > 150 Then
                     ' Squares the step between vertically adjacent pixels. Only steps above 14
                     ' levels count, since 15 squared is 225 and 14 squared is 196.
                     SLast = (R00 - bLast) ^ 2
@@ -585,8 +607,9 @@ Partial Public Class Main
             If sdiR > pMax Then pMax = sdiR
             If sdiR > 1.5 * pMax Then pMax = 0
             ' Percent of the highest sum seen so far. A sum of 450 against a peak of 600 shows
-            ' 75%.
-            Dim ix As Integer = CInt(sdiR / pMax * 100)
+            ' 75%. With no peak yet, as on a flat or black frame, it shows 0%.
+            Dim ix As Integer = 0
+            If pMax > 0 Then ix = CInt(sdiR / pMax * 100)
             ' Below 10% the peak is dropped, so the next batch sets a new one.
             If ix < 10 Then
                 pMax = 0

@@ -117,9 +117,8 @@ Partial Public Class Main
                 SaveSetting("Tele", "Paras", "Snap", "0")
                 ' This busy-waits one second on the UI thread before the helper is killed and
                 ' restarted. Errors from either step are ignored.
-                Dim t As Double = DateAndTime.Timer()
-                Dim future As Double = t + 1
-                While DateAndTime.Timer < future
+                Dim t As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+                While t.ElapsedMilliseconds < 1000
                 End While
                 Try
                     Killsnap()
@@ -154,11 +153,15 @@ Partial Public Class Main
 		Else
 			s = FileListBox1.Path & FileListBox1.FileName
 		End If
+		' An image that is replaced is released, so its file is no longer held open.
+		Dim old1 As Image = PictureBox1.Image, old2 As Image = PictureBox2.Image
 		PictureBox2.Image = System.Drawing.Image.FromFile(s)
+		If old2 IsNot Nothing And old2 IsNot PictureBox2.Image Then old2.Dispose()
 		fileName_noPath = FileListBox1.FileName
 		ToolStripStatusLabel1.Text = "Last saved image: " & s
 		' During calibration the main view keeps its overlay, so only the thumbnail changes.
 		If Not GLB.bCali Then PictureBox1.Image = System.Drawing.Image.FromFile(s)
+		If old1 IsNot Nothing And old1 IsNot PictureBox1.Image Then old1.Dispose()
     End Sub
 
     Private Sub PictureBox2_Paint(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles PictureBox2.Paint
@@ -169,6 +172,7 @@ Partial Public Class Main
         drawPoint.Y = 5.0F
         ' These three names are never drawn as a caption on the thumbnail.
         If fileName_noPath <> "IMAGE0000.bmp" And fileName_noPath <> "Frozen" And fileName_noPath <> "Manual Zone Adjustments" Then eventArgs.Graphics.DrawString(fileName_noPath, drawFont, drawBrush, drawPoint)
+        drawFont.Dispose() : drawBrush.Dispose()
     End Sub
 
     Private Sub PictureBox2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PictureBox2.Click
@@ -383,6 +387,7 @@ Partial Public Class Main
         G.DrawEllipse(p, yc - r9, xc - r9, 2 * r9, 2 * r9)
         p.Color = System.Drawing.Color.Blue
         G.DrawEllipse(p, yc - r11, xc - r11, 2 * r11, 2 * r11)
+        G.Dispose() : p.Dispose()
         AfterBmp = cirBmp
         PictureBox1.Image = AfterBmp
     End Sub
@@ -429,6 +434,7 @@ Partial Public Class Main
         Gr.DrawEllipse(p, yc - r9, xc - r9, 2 * r9, 2 * r9)
         p.Color = System.Drawing.Color.Blue
         Gr.DrawEllipse(p, yc - r11, xc - r11, 2 * r11, 2 * r11)
+        Gr.Dispose() : p.Dispose()
 
         AfterBmp = cirBmp
         PictureBox1.Image = AfterBmp
@@ -443,7 +449,7 @@ Partial Public Class Main
     Private Sub CirLocated1()
         Dim iprofile(480) As Boolean
         Dim iprofile1(640) As Boolean
-        Dim loc1(500) As Integer
+        Dim loc1(639) As Integer
         Dim loc1x(500) As Integer
         Dim loc11x(640) As Integer
         Dim loc1y(480) As Integer

@@ -64,10 +64,10 @@ Partial Public Class Main
                 For w = rc - 5 To rc
 
                     For R1 = 1 To 180
-                        ' The angle R1 / 360 is taken in radians by Math.Sin and Math.Cos. Sample
-                        ' points outside the 480 x 640 frame are skipped, not clamped.
-                        xs = j + Math.Round(w * Math.Sin(R1 / 360))
-                        ys = I + Math.Round(w * Math.Cos(R1 / 360))
+                        ' 180 samples every 2 degrees round the whole ring. Sample points outside
+                        ' the 480 x 640 frame are skipped, not clamped.
+                        xs = j + Math.Round(w * Math.Sin(2 * Math.PI * R1 / 180))
+                        ys = I + Math.Round(w * Math.Cos(2 * Math.PI * R1 / 180))
                         If xs < 1 Or ys < 1 Or xs >= 480 Or ys >= 640 Then Continue For
                         Lum0 += imed0(xs, ys)
                     Next
@@ -110,10 +110,11 @@ Partial Public Class Main
         Dim xs2 As Integer = xs
         Dim j2 As Integer = j
         ' Fine search of ±10 in steps of 2. w1 carries over from the coarse pass, so a candidate
-        ' wins only if it is strictly darker. Sums that cross the lower or right edge are
-        ' truncated, which makes them smaller.
+        ' wins only if it is strictly darker. A square that crosses the lower or right edge is
+        ' skipped, as its truncated sum would be smaller.
         For C = j - 10 To j + 10 Step 2
             For B = xs - 10 To xs + 10 Step 2
+                If B + Zsize > 480 Or C + Zsize > 640 Then Continue For
                 Dim tv As Long = 0
                 For A = C To C + Zsize - 1
                     For W = B To B + Zsize - 1
@@ -221,6 +222,7 @@ Partial Public Class Main
         ' replaces the displayed image.
         oImage = Bitmap.FromHbitmap(CType(HDL, IntPtr))
         PictureBox1.Image = Bitmap.FromHbitmap(CType(HDL, IntPtr))
+        DeleteObject(HDL)
         PictureBox1.Visible = True
         ToolStripStatusLabel1.Text = ""
         fileName_noPath = "Manual Zone Adjustments"
@@ -248,6 +250,7 @@ Partial Public Class Main
         ' xc is the row and yc the column, so yc goes in as the drawing x and xc as y. The
         ' circle's bounding box is 2r wide, centred on (yc, xc).
         g.DrawEllipse(p1, yc - r, xc - r, 2 * r, 2 * r)
+        g.Dispose() : p1.Dispose()
         AfterBmp = NewBmp
         Me.PictureBox1.Image = CType(AfterBmp, Image)
     End Sub
@@ -273,6 +276,7 @@ Partial Public Class Main
 
 
         Dim NewBmp As Bitmap = New Bitmap(TempBmpNew)
+        TempBmpNew.Dispose()
         If bCali Then
             rc = Zsize / 2
         End If

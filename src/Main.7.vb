@@ -257,7 +257,9 @@ Partial Public Class Main
 
 
                 'Count the Number of scratches and defects in each zone
-                If aL2 > 0 And aL2 < 4 And aL2 > 30 * ScratchL Then
+                ' A scratch is long and thin: more than 30 times as long as it is wide, so over
+                ' 30 long, as the width is at least 1.
+                If aL2 > 0 And aL2 > 4 And aL2 > 30 * ScratchL Then
                     iZSD(xIndex, 2) = 1
                 Else
                     iZSD(xIndex, 2) = 2
@@ -349,6 +351,7 @@ Partial Public Class Main
                 End If
             Next xIndex
 
+            usePen.Dispose()
             usePen = New Pen(Color.Red, 1)
             Dim lpen As New Pen(Color.Blue, 1)
             Dim open As New Pen(Color.Orange, 1)
@@ -373,6 +376,7 @@ Partial Public Class Main
 
                 Next y
             Next x
+            lpen.Dispose() : open.Dispose()
             If Report Then
                 '---------------write a abstract of the test to the Form6 for report------------
                 If SSOption > 1 Or bCap Then
@@ -393,10 +397,10 @@ Partial Public Class Main
                 Next x
 
                 If MMode = 1 Then
-                    ' A count fails when it is above its limit. The tests with >= fail at the
-                    ' limit, so a limit of n allows n - 1 and a limit of 0 fails with no defects
-                    ' at all. ASD(0), BSD(0), BSD(4), DSD(0) and DSD(1) never affect the result.
-                    If ASD(1) > xCrit(32) Or ASD(2) >= xCrit(46) Or ASD(3) > xCrit(48) Or BSD(1) > xCrit(40) Or BSD(2) >= xCrit(52) Or BSD(3) > xCrit(54) Or DSD(2) > xCrit(58) Then
+                    ' A count fails when it is above its limit, so a limit of n allows n. Each
+                    ' scratch and defect class is checked against the limit shown beside it on the
+                    ' report. BSD(0), DSD(0) and DSD(1) never affect the result.
+                    If ASD(1) > xCrit(34) Or ASD(0) > xCrit(36) Or ASD(2) > xCrit(46) Or ASD(3) > xCrit(48) Or BSD(1) > xCrit(38) Or BSD(4) > xCrit(40) Or BSD(2) > xCrit(52) Or BSD(3) > xCrit(54) Or DSD(2) > xCrit(58) Then
                         Form6.PF.Text = "FAIL"
                         Form6.PF.ForeColor = Color.Red
                     Else
@@ -404,9 +408,9 @@ Partial Public Class Main
                         Form6.PF.ForeColor = Color.Blue
                     End If
                 Else
-                    ' In single mode, Zone A defects of both sizes are checked against the same
-                    ' limit, xCrit(22).
-                    If ASD(1) > xCrit(12) Or ASD(2) > xCrit(22) Or ASD(3) > xCrit(22) Or BSD(1) > xCrit(16) Or BSD(2) >= xCrit(26) Or BSD(3) > xCrit(28) Or DSD(2) > xCrit(32) Then
+                    ' In single mode, Zone A scratches of both widths are checked against the
+                    ' same limit, xCrit(12), and Zone A defects of both sizes against xCrit(22).
+                    If ASD(1) > xCrit(12) Or ASD(0) > xCrit(12) Or ASD(2) > xCrit(22) Or ASD(3) > xCrit(22) Or BSD(1) > xCrit(14) Or BSD(4) > xCrit(16) Or BSD(2) > xCrit(26) Or BSD(3) > xCrit(28) Or DSD(2) > xCrit(32) Then
                         Form6.PF.Text = "FAIL"
                         Form6.PF.ForeColor = Color.Red
                     Else
@@ -534,7 +538,7 @@ Partial Public Class Main
                     End If
                 End If
 
-                Form6.Threshold.Text = "[Zone A] " + iCriteria(2) + " [Zone B] " + iCriteria(6) + " [Zone D] " + iCriteria(10)
+                Form6.Threshold.Text = "[Zone A] " + If(MMode = 1, iCriteria(4), iCriteria(2)) + " [Zone B] " + iCriteria(6) + " [Zone D] " + iCriteria(10)
             Else '----------------------------------------------------------------------------------------
                 'write the test information to the test images
                 Dim iFont1 As New Font("Arial Rounded MT Bold", 24)
@@ -556,7 +560,7 @@ Partial Public Class Main
                 Next x
 
                 If MMode = 1 Then
-                    If ASD(1) > xCrit(32) Or ASD(2) >= xCrit(46) Or ASD(3) > xCrit(48) Or BSD(1) > xCrit(40) Or BSD(2) >= xCrit(52) Or BSD(3) > xCrit(54) Or DSD(2) > xCrit(58) Then
+                    If ASD(1) > xCrit(34) Or ASD(0) > xCrit(36) Or ASD(2) > xCrit(46) Or ASD(3) > xCrit(48) Or BSD(1) > xCrit(38) Or BSD(4) > xCrit(40) Or BSD(2) > xCrit(52) Or BSD(3) > xCrit(54) Or DSD(2) > xCrit(58) Then
                         TResult = "FAIL"
                         gPic.DrawString(TResult, iFont1, Ft2Brush, cPoint)
                     Else
@@ -564,7 +568,7 @@ Partial Public Class Main
                         gPic.DrawString(TResult, iFont1, Ft3Brush, cPoint)
                     End If
                 Else
-                    If ASD(1) > xCrit(12) Or ASD(2) > xCrit(22) Or ASD(3) > xCrit(22) Or BSD(1) > xCrit(16) Or BSD(2) >= xCrit(26) Or BSD(3) > xCrit(28) Or DSD(2) > xCrit(32) Then
+                    If ASD(1) > xCrit(12) Or ASD(0) > xCrit(12) Or ASD(2) > xCrit(22) Or ASD(3) > xCrit(22) Or BSD(1) > xCrit(14) Or BSD(4) > xCrit(16) Or BSD(2) > xCrit(26) Or BSD(3) > xCrit(28) Or DSD(2) > xCrit(32) Then
                         TResult = "FAIL"
                         gPic.DrawString(TResult, iFont1, Ft2Brush, cPoint)
                     Else
@@ -798,10 +802,13 @@ Partial Public Class Main
                 cPoint.X = 560
                 TResult = Format(Now, "yyMMddHHmmss")
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
+                iFont1.Dispose() : iFont2.Dispose() : iFont3.Dispose() : font1.Dispose() : myfont.Dispose()
+                colorBrush.Dispose() : Ft2Brush.Dispose() : Ft3Brush.Dispose()
 
             End If
         End If
         ' The same bitmap is shown on Form6 when Report is set and on the main form otherwise.
+        gPic.Dispose() : usePen.Dispose()
         AfterBmp = NewImage
         If Report Then
             Form6.PictureBox1.Image = AfterBmp

@@ -155,9 +155,9 @@ Partial Public Class Main
     ''' Any exception thrown out of DoEvents is discarded.
     ''' </summary>
     Public Sub sleep(ByVal mmsec As Integer)
-        Dim Timedelay As Double
-        Timedelay = VB.Timer + (mmsec * 0.001)
-        While VB.Timer < Timedelay
+        Dim Timedelay As Diagnostics.Stopwatch
+        Timedelay = Diagnostics.Stopwatch.StartNew()
+        While Timedelay.ElapsedMilliseconds < mmsec
             Try
                 Application.DoEvents()
             Catch ex As Exception
@@ -233,7 +233,7 @@ Partial Public Class Main
             Else
                 ' Cancelling the folder choice sets isCancel and nothing is saved.
                 Fn2 = Format(Val(Mid(fileName0, Len(fileName0) - 7, 4)) + 1, "0000")
-                fileName0 = filePath + fileBase + Fn2 + fileEXE
+                fileName0 = IO.Path.Combine(filePath, fileBase + Fn2 + fileEXE)
                 isCancel = True
                 Exit Sub
             End If
@@ -327,9 +327,10 @@ Partial Public Class Main
                         fileName_noPath = ""
                         fileName_noPath = fileBase & Fn2 & fileEXE
                         ' fileName0 takes the four-digit form, so the next automatic number
-                        ' continues from it (0013 in the example). This save still goes to fstr,
-                        ' the name as chosen.
+                        ' continues from it (0013 in the example). This save goes to that name
+                        ' too, which the list and the summary use.
                         fileName0 = filePath & fileName_noPath
+                        fstr = fileName0
 
 
                     Else
@@ -367,6 +368,7 @@ Partial Public Class Main
         picY = pt.Y - Form6.Top
         G = Graphics.FromImage(pic)
         G.DrawImage(bmp, 0, 0, New Rectangle(picX, picY, Wdth, Heigt), GraphicsUnit.Pixel)
+        G.Dispose() : bmp.Dispose()
 
 
         ' Any extension outside the four listed is written as BMP data.
@@ -386,6 +388,7 @@ Partial Public Class Main
         End Select
 
         pic.Save(fstr, formatImage)
+        pic.Dispose()
 
         Form6.Refresh()
         fileName0 = fstr
@@ -394,7 +397,10 @@ Partial Public Class Main
 
 
         ToolStripStatusLabel1.Text = "Last saved image: " & fileName0
-        ' Image.FromFile keeps the file open while these images are held.
+        ' Image.FromFile keeps the file open while these images are held, so the ones they
+        ' replace are released.
+        If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox2.Image = System.Drawing.Image.FromFile(fstr)
         PictureBox1.Image = System.Drawing.Image.FromFile(fstr)
         ToolStripStatusLabel1.Text = "Last saved image: " & fileName0
@@ -646,7 +652,7 @@ Partial Public Class Main
     End Sub
     Public Sub F8()
 
-        ' Ends every process named EXCEL, not only one holding sumFile.
+        ' Ends the EXCEL process whose window shows the summary file.
         KillAllExcels()
 
         If Not System.IO.File.Exists(sumFile) Then
@@ -666,7 +672,7 @@ Partial Public Class Main
         Dim ps As System.Diagnostics.Process()
         ps = System.Diagnostics.Process.GetProcessesByName("EXCEL")
         For Each p As System.Diagnostics.Process In ps
-            p.Kill()
+            If p.MainWindowTitle.Contains(IO.Path.GetFileName(sumFile)) Then p.Kill()
         Next
     End Sub
 
@@ -722,8 +728,11 @@ Partial Public Class Main
             ' handle.
             HDL = AxVideoCap1.SnapShot2HBITMAP
 
+            ' The previous bitmaps are released, and the snapshot's handle once both are made.
+            oImage.Dispose() : PictureBox1.Image.Dispose()
             oImage = Bitmap.FromHbitmap(New IntPtr(HDL))
             PictureBox1.Image = System.Drawing.Image.FromHbitmap(New IntPtr(HDL))
+            DeleteObject(HDL)
             PictureBox1.Visible = True
             ToolStripStatusLabel1.Text = ""
             fileName_noPath = "Manual Zone Adjustments"

@@ -52,6 +52,7 @@ Partial Public Class Main
 
     Private Sub Z20_Click(ByVal sender As Object, _
             ByVal e As System.EventArgs) Handles Z20.Click
+        PictureBox1.Visible = False
         AxVideoCap1.Width = GLB.pWidth * 2
         AxVideoCap1.Height = GLB.pHeight * 2
         AxVideoCap1.Left = 3 - ((GLB.pWidth * 2 - GLB.pWidth) / 2)

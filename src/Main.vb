@@ -159,31 +159,31 @@ Partial Public Class Main
     '=====================================================================
     '    ----- Public function declarations -----
     'hwnd	Identifies the window to change. 
-    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As Long, ByVal nIndex As Long, ByVal dwNewLong As Long) As Long
+    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As IntPtr, ByVal nIndex As Int32, ByVal dwNewLong As Int32) As Int32
 
     'SetWindowPos returns TRUE if successful, or FALSE otherwise.
-    Public Declare Function SetWindowPos Lib "user32" Alias "SetWindowPos" (ByVal hWnd As Long, ByVal hWndInsertAfter As Long, ByVal x As Long, ByVal y As Long, ByVal cx As Long, ByVal cy As Long, ByVal wFlags As Long) As Long
+    Public Declare Function SetWindowPos Lib "user32" Alias "SetWindowPos" (ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal x As Int32, ByVal y As Int32, ByVal cx As Int32, ByVal cy As Int32, ByVal wFlags As Int32) As Int32
 
     ''' <summary>
     ''' DestroyWindow returns False on failure, such as when the handle is invalid or owned by
     ''' another thread.
     ''' </summary>
-    Public Declare Function DestroyWindow Lib "user32" (ByVal hndw As Long) As Boolean
+    Public Declare Function DestroyWindow Lib "user32" (ByVal hndw As IntPtr) As Boolean
 
     ''' <summary>
     ''' The argument is one of the SM_ indices above. The call returns 0 for an index it does not
     ''' know.
     ''' </summary>
-    Public Declare Function GetSystemMetrics Lib "user32" (ByVal nIndex As Long) As Long
+    Public Declare Function GetSystemMetrics Lib "user32" (ByVal nIndex As Int32) As Int32
 
     ''' <summary>
     ''' The ANSI entry point is used, so the string is marshalled in the system code page.
     ''' Characters outside it do not survive.
     ''' </summary>
-    Public Declare Function SetWindowText Lib "user32" Alias "SetWindowTextA" (ByVal hWnd As Long, ByVal lpString As String) As Long
+    Public Declare Function SetWindowText Lib "user32" Alias "SetWindowTextA" (ByVal hWnd As IntPtr, ByVal lpString As String) As Int32
 
     ' delete graphic object
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Long) As Int32
+    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As IntPtr) As Int32
 
     'added for optimizing particle measurement
     Public bAna As Boolean 'measurement flag

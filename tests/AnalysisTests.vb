@@ -126,15 +126,15 @@ Public Class AnalysisTests
 
     ''' <summary>
     ''' A Zone B defect of 2.5 against the limit of Zone B defects of 2-5 (index 26 for single-mode
-    ''' fibre, 52 for multi-mode): a count at the limit fails; a Zone D defect of 10 against index
-    ''' 32 or 58, which fails only above the limit.
+    ''' fibre, 52 for multi-mode); a Zone D defect of 10 against index 32 or 58. A count fails
+    ''' only above its limit.
     ''' </summary>
     <Theory>
-    <InlineData(0, 5, 26, "5", "PASS")>
-    <InlineData(0, 5, 26, "1", "FAIL")>
+    <InlineData(0, 5, 26, "1", "PASS")>
+    <InlineData(0, 5, 26, "0", "FAIL")>
     <InlineData(0, 5, 26, "No Limit", "PASS")>
-    <InlineData(1, 5, 52, "1", "FAIL")>
-    <InlineData(1, 5, 52, "2", "PASS")>
+    <InlineData(1, 5, 52, "0", "FAIL")>
+    <InlineData(1, 5, 52, "1", "PASS")>
     <InlineData(0, 17, 32, "1", "PASS")>
     <InlineData(1, 17, 58, "0", "FAIL")>
     <InlineData(1, 17, 58, "No Limit", "PASS")>
@@ -148,6 +148,65 @@ Public Class AnalysisTests
         Assert.Equal(If(mode = 1, "Fiber Type: Multi-Mode", "Fiber Type: Single Mode"), Forms.Form6.Mode.Text)
         Assert.Equal(If(mode = 1, "Scratches (width > 5µm)", "Scratches (width > 3µm)"), Forms.Form6.IB2.Text)
         Close()
+    End Sub
+
+    ''' <summary>
+    ''' A thin dark line of 80 pixels (50 at rc = 100) is a scratch: in Zone B (row 180) for both
+    ''' fibre types, in Zone A of multi-mode fibre (row 225). It is judged against its own limit
+    ''' (14 and 38 Zone B, 34 Zone A), on the report or stamped on the image.
+    ''' </summary>
+    <Theory>
+    <InlineData(0, 180, "TBS1", 14, "No Limit", True, "PASS")>
+    <InlineData(0, 180, "TBS1", 14, "0", True, "FAIL")>
+    <InlineData(1, 180, "TBS1", 38, "No Limit", False, "PASS")>
+    <InlineData(1, 225, "TAS1", 34, "No Limit", True, "PASS")>
+    Public Sub Scratch_IsCountedAsScratch_AndJudgedAgainstItsLimit(ByVal mode As Integer, ByVal row As Integer, ByVal cell As String, ByVal index As Integer, ByVal limit As String, ByVal report As Boolean, ByVal verdict As String)
+        Start(Probe, WithSpot(EndFace(), 280, row, 80, 1))
+        Main.MMode = mode
+        Main.Report = report
+        iCriteria(index) = limit
+        AnalyseOn()
+        Freeze()
+        If report Then
+            Assert.Equal("1", Forms.Form6.Panel1.Controls(cell).Text)
+            Assert.Equal(verdict, Forms.Form6.PF.Text)
+        Else
+            Using b As New Bitmap(Main.PictureBox1.Image)
+                Dim stamp = Enumerable.Range(530, 100).Select(Function(x) b.GetPixel(x, 30))
+                Assert.Contains(stamp, If(verdict = "FAIL", Function(c As Color) c.R > 200 And c.B < 60, Function(c As Color) c.B > 200 And c.R < 60))
+            End Using
+        End If
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub ZoneLocation_BrightLineAcrossTheFrame_StillFindsTheFibre()
+        Dim b = EndFace()
+        Using g As Graphics = Graphics.FromImage(b)
+            g.FillRectangle(Brushes.White, 20, 40, 601, 2)
+        End Using
+        Start(Probe, b)
+        AnalyseOn()
+        Freeze()
+        Assert.Equal(0, Main.ErrCode)
+        Assert.InRange(Main.xc, 238, 242)
+        Assert.True(Forms.Form6.Visible)
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub BitmapBytes_UnlockWritesTheArrayBackIntoTheBitmap()
+        For Each pf In {Imaging.PixelFormat.Format32bppArgb, Imaging.PixelFormat.Format8bppIndexed}
+            Using b As New Bitmap(640, 480, pf)
+                Dim bytes As New BitmapBytes(b)
+                bytes.LockBitmap()
+                bytes.MyBmpArray(10, 20) = 255
+                bytes.UnlockBitmap()
+                Assert.Equal(b.Palette.Entries.Length > 0, pf = Imaging.PixelFormat.Format8bppIndexed)
+                Assert.Equal(If(pf = Imaging.PixelFormat.Format8bppIndexed, b.Palette.Entries(255), Color.White).ToArgb(), b.GetPixel(20, 10).ToArgb())
+                Assert.Equal(b.GetPixel(21, 10).ToArgb(), b.GetPixel(20, 11).ToArgb())
+            End Using
+        Next
     End Sub
 
     <Fact>

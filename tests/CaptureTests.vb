@@ -66,6 +66,37 @@ Public Class CaptureTests
     End Sub
 
     <Fact>
+    Public Sub DeclinedOverwrite_SavesUnderTheChosenNameWithFourDigits_AndNumberingGoesOn()
+        Fresh()
+        Directory.CreateDirectory(Images)
+        File.WriteAllText(Path.Combine(Images, "CON0001.bmp"), "old")
+        Start(Probe, EndFace(), fresh:=False)
+        ' No to replacing, then "FIB42" typed in the Save As dialog.
+        Answer(DialogResult.No, Sub(f) Answer(DialogResult.OK, Sub(d)
+                                                                        d.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "CON0001").Text = "FIB42"
+                                                                        d.Controls.OfType(Of Button).First(Function(c) c.Text = "Save").PerformClick()
+                                                                    End Sub))
+        Customize()
+        Assert.True(File.Exists(Path.Combine(Images, "FIB0042.bmp")))
+        Assert.Equal("FIB0042.bmp", Main.FileListBox1.SelectedItem)
+        Customize()
+        Assert.True(File.Exists(Path.Combine(Images, "FIB0043.bmp")))
+        Close()
+    End Sub
+
+    <Fact>
+    Public Sub AnalysedCapture_FolderGoneAndCancelled_GivesTheCameraItsSettingsBack()
+        Start(Probe, EndFace())
+        AnalyseOn()
+        Main.filePath = Path.Combine(Work, "gone")
+        Dim seen = Answer(DialogResult.OK, Sub(f) Answer(DialogResult.Cancel))
+        Customize()
+        Assert.Contains("no longer exists", seen(0))
+        Assert.Equal("128 64", Main.AxVideoCap1.Brightness.Value & " " & Main.AxVideoCap1.Contrast.Value)
+        Close()
+    End Sub
+
+    <Fact>
     Public Sub J7_AnalysedCaptures_AppendSummaryLinesToCopyOfTemplate()
         Start(Probe, EndFace())
         AnalyseOn()

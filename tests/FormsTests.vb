@@ -85,12 +85,12 @@ Public Class FormsTests
         Forms.fmCri.btnCancel.PerformClick()
         Assert.Equal("5", iCriteria(26))
         Forms.fmCri.Show()
-        Forms.fmCri.DataGridView1.Rows(12).Cells(1).Value = "1"
+        Forms.fmCri.DataGridView1.Rows(12).Cells(1).Value = "0"
         Forms.fmCri.btnOK.PerformClick()
         Freeze()
         Assert.Equal("FAIL", Forms.Form6.PF.Text)
         Close()
-        Assert.Equal("1", File.ReadAllLines(Path.Combine(Work, "Criteria.ini"))(26))
+        Assert.Equal("0", File.ReadAllLines(Path.Combine(Work, "Criteria.ini"))(26))
     End Sub
 
     <Fact>
@@ -101,6 +101,12 @@ Public Class FormsTests
         Assert.False(Main.is640)
         Assert.False(Forms.Options.CheckBoxDis.Enabled)
         Assert.False(Main.CalibrationToolStripMenuItem.Enabled)
+        ' Zones still ticked from before: the picture of another size is not analysed.
+        AnalyseOn()
+        Dim seen = Answer(DialogResult.OK)
+        Freeze()
+        Assert.Contains("Wrong size", seen(0))
+        Assert.Equal("All or part of fiber core is out of the screen.", Main.ToolStripStatusLabel1.Text)
         Close()
     End Sub
 
@@ -168,7 +174,10 @@ Public Class FormsTests
 
     <Fact>
     Public Sub J21_FocusBar_FallsOnBlurredFrame_AndClickStartsNewPeak()
-        Start(Probe, Stripes(False))
+        Start(Probe, Nothing)
+        Assert.Equal(0, WaitForBar(Function(v) True))
+        Assert.Equal("0%", Main.ToolStripStatusLabel1.Text)
+        SetFrame(Stripes(False))
         Assert.Equal(100, WaitForBar(Function(v) v = 100))
         Assert.Equal("100%", Main.ToolStripStatusLabel1.Text)
         SetFrame(Stripes(True))

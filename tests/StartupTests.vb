@@ -25,6 +25,8 @@ Public Class StartupTests
         Assert.False(Main.CustomizeToolStripMenuItem.Enabled)
         Assert.False(Main.CalibrationToolStripMenuItem.Enabled)
         Close()
+        ' Criteria.ini, not read without a probe, is left as it was.
+        Assert.Equal("0", File.ReadAllLines(Path.Combine(Work, "Criteria.ini"))(12))
     End Sub
 
     <Fact>

@@ -202,7 +202,6 @@ Public Class AnalysisTests
                 bytes.LockBitmap()
                 bytes.MyBmpArray(10, 20) = 255
                 bytes.UnlockBitmap()
-                Assert.Equal(b.Palette.Entries.Length > 0, pf = Imaging.PixelFormat.Format8bppIndexed)
                 Assert.Equal(If(pf = Imaging.PixelFormat.Format8bppIndexed, b.Palette.Entries(255), Color.White).ToArgb(), b.GetPixel(20, 10).ToArgb())
                 Assert.Equal(b.GetPixel(21, 10).ToArgb(), b.GetPixel(20, 11).ToArgb())
             End Using

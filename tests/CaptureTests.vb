@@ -72,10 +72,11 @@ Public Class CaptureTests
         File.WriteAllText(Path.Combine(Images, "CON0001.bmp"), "old")
         Start(Probe, EndFace(), fresh:=False)
         ' No to replacing, then "FIB42" typed in the Save As dialog.
-        Answer(DialogResult.No, Sub(f) Answer(DialogResult.OK, Sub(d)
-                                                                        d.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "CON0001").Text = "FIB42"
-                                                                        d.Controls.OfType(Of Button).First(Function(c) c.Text = "Save").PerformClick()
-                                                                    End Sub))
+        Dim saveAs As Action(Of Form) = Sub(d)
+                                            d.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "CON0001").Text = "FIB42"
+                                            d.Controls.OfType(Of Button).First(Function(c) c.Text = "Save").PerformClick()
+                                        End Sub
+        Answer(DialogResult.No, Sub(f) Answer(DialogResult.OK, saveAs))
         Customize()
         Assert.True(File.Exists(Path.Combine(Images, "FIB0042.bmp")))
         Assert.Equal("FIB0042.bmp", Main.FileListBox1.SelectedItem)

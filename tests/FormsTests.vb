@@ -107,6 +107,12 @@ Public Class FormsTests
         Freeze()
         Assert.Contains("Wrong size", seen(0))
         Assert.Equal("All or part of fiber core is out of the screen.", Main.ToolStripStatusLabel1.Text)
+        Assert.Equal("128 64", Main.AxVideoCap1.Brightness.Value & " " & Main.AxVideoCap1.Contrast.Value)
+        ' A capture from the live picture too: the camera gets its settings back.
+        Freeze()
+        Answer(DialogResult.OK)
+        Main.CustomizeToolStripMenuItem.PerformClick()
+        Assert.Equal("128 64", Main.AxVideoCap1.Brightness.Value & " " & Main.AxVideoCap1.Contrast.Value)
         Close()
     End Sub
 

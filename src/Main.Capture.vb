@@ -97,7 +97,7 @@ Partial Public Class Main
             Dim result As Microsoft.VisualBasic.MsgBoxResult
             result = MsgBox(message, vbQuestion + vbCritical + vbYesNo, "ConnectorView")
             ' Yes falls through and the existing file is overwritten.
-            If result = 7 Then     ' User chose No.
+            If result = MsgBoxResult.No Then
                 Dim j1 As Integer, s(), s1 As String, fName As Object, bFoundz As Boolean
                 With SaveFileDialog1
                     .CheckPathExists = True
@@ -320,7 +320,7 @@ Partial Public Class Main
             Dim message = "File " & fileName & " already exists." & vbCrLf & "Do you want to replace it?"
             Dim result As Microsoft.VisualBasic.MsgBoxResult
             result = MsgBox(message, vbQuestion + vbCritical + vbYesNo, "ConnectorView")
-            If result = 7 Then     ' User chose No.
+            If result = MsgBoxResult.No Then
                 Dim j1 As Integer, s(), s1 As String, fName As Object, bFoundz As Boolean
                 With SaveFileDialog1
                     .CheckPathExists = True

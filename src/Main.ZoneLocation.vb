@@ -492,16 +492,14 @@ Partial Public Class Main
                 FindC()
                 Exit Sub
             End If
-            ' At 2% or more, about 6144 of the 307200 pixels, the image has too many edges. The
-            ' SM_CXFRAME and SM_CYFRAME constants equal 32 and 33, which continues the 31 to 37
-            ' code sequence.
+            ' At 2% or more, about 6144 of the 307200 pixels, the image has too many edges.
             If iyu / (640 * 480) >= 0.02 Then
-                ErrCode = SM_CXFRAME
+                ErrCode = 32
                 FindC()
                 Exit Sub
             End If
 			If iy2 >= 40 Then
-                ErrCode = SM_CYFRAME
+                ErrCode = 33
 				FindC()
 				Exit Sub
 			End If

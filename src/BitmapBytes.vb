@@ -37,9 +37,6 @@ Public Class BitmapBytes
 
         Dim NumBytes As Integer
 
-        ' Pixels are read from the bitmap passed to New, and UnlockBitmap writes them back there.
-        Dim temp As Bitmap = MyBmp
-
         Dim currentIndex As Integer
         Dim startY As Integer
         Dim startX As Integer
@@ -48,12 +45,13 @@ Public Class BitmapBytes
         Dim currentY As Integer
         Dim currentX As Integer
 
-        If temp.PixelFormat.ToString = "Format8bppIndexed" Then
+        ' Pixels are read from the bitmap passed to New, and UnlockBitmap writes them back there.
+        If MyBmp.PixelFormat = PixelFormat.Format8bppIndexed Then
             'format(look) - 256 levels of gray, 1 byte for pixel
-            MyBmpData = temp.LockBits(BmpRectangle, ImageLockMode.ReadWrite, PixelFormat.Format8bppIndexed)
+            MyBmpData = MyBmp.LockBits(BmpRectangle, ImageLockMode.ReadWrite, PixelFormat.Format8bppIndexed)
         Else
             'format(look) - 3 bytes for pixel
-            MyBmpData = temp.LockBits(BmpRectangle, ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
+            MyBmpData = MyBmp.LockBits(BmpRectangle, ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
         End If
 
         ' Stride is negative for bottom-up bitmaps. The row offsets below assume a positive
@@ -68,7 +66,7 @@ Public Class BitmapBytes
         Marshal.Copy(MyBmpData.Scan0, ImageBytes, 0, NumBytes)
 
 
-        If temp.PixelFormat.ToString = "Format8bppIndexed" Then
+        If MyBmp.PixelFormat = PixelFormat.Format8bppIndexed Then
             For startY = 0 To 479
 
                 ' Each row starts at a multiple of the stride, so any padding bytes at the end
@@ -117,7 +115,7 @@ Public Class BitmapBytes
 
         ' The format of MyBmp chooses the layout here, so it must match the layout chosen in
         ' LockBitmap.
-        If MyBmp.PixelFormat.ToString = "Format8bppIndexed" Then
+        If MyBmp.PixelFormat = PixelFormat.Format8bppIndexed Then
 
             ' Copy the RGB values back to the bitmap
             For startY = 0 To 479

@@ -3,14 +3,11 @@ Public Class Form6
     Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         Dim fontspec As New Font("Arial", 16)
         Dim brushspec As New SolidBrush(Color.OrangeRed)
-        Dim fontText As New Font("Arial", 10)
-        Dim brushText As New SolidBrush(Color.Black)
         Dim pt As New PointF
         pt.X = 10
         pt.Y = 10
         e.Graphics.DrawString(Main.fileName_noPath, fontspec, brushspec, pt)
-        pt.Y = 450
-        fontspec.Dispose() : brushspec.Dispose() : fontText.Dispose() : brushText.Dispose()
+        fontspec.Dispose() : brushspec.Dispose()
     End Sub
 
 

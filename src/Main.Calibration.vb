@@ -220,8 +220,8 @@ Partial Public Class Main
         HDL = AxVideoCap1.SnapShot2HBITMAP
         ' Each FromHbitmap call builds its own bitmap, so oImage stays unmarked when DrawCir
         ' replaces the displayed image.
-        oImage = Bitmap.FromHbitmap(CType(HDL, IntPtr))
-        PictureBox1.Image = Bitmap.FromHbitmap(CType(HDL, IntPtr))
+        oImage = Bitmap.FromHbitmap(HDL)
+        PictureBox1.Image = Bitmap.FromHbitmap(HDL)
         DeleteObject(HDL)
         PictureBox1.Visible = True
         ToolStripStatusLabel1.Text = ""
@@ -237,14 +237,11 @@ Partial Public Class Main
 
     'Algorithem for Circular area opening
     Sub DrawCir()
-        Dim TempBmpNew As Bitmap
         Dim p1 As New Pen(Color.Red, 1)
-        TempBmpNew = New Bitmap(oImage)
         Dim g As Graphics
 
-        Dim NewBmp As Bitmap = New Bitmap(TempBmpNew)
+        Dim NewBmp As Bitmap = New Bitmap(oImage)
 
-        TempBmpNew.Dispose()
         g = Graphics.FromImage(NewBmp)
         Dim r As Integer = Zsize / 2
         ' xc is the row and yc the column, so yc goes in as the drawing x and xc as y. The
@@ -252,7 +249,7 @@ Partial Public Class Main
         g.DrawEllipse(p1, yc - r, xc - r, 2 * r, 2 * r)
         g.Dispose() : p1.Dispose()
         AfterBmp = NewBmp
-        Me.PictureBox1.Image = CType(AfterBmp, Image)
+        Me.PictureBox1.Image = AfterBmp
     End Sub
 
     Private Sub CaptureOrFreezeToolStripMenuItem_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles CaptureOrFreezeToolStripMenuItem.Click
@@ -261,11 +258,9 @@ Partial Public Class Main
 
     Sub Gray()
         Dim Avgi, Avgc, Avgv As Integer
-        Dim TempBmpNew As Bitmap
         Dim P As Integer
         Dim Q As Integer
         Dim JJ As Integer
-        TempBmpNew = New Bitmap(oImage)
 
         Dim L, H, R, T, B As Integer
         Dim L1, T1, Qc, M1, M2 As Integer
@@ -275,8 +270,7 @@ Partial Public Class Main
         Dim RiD, ssImin, ssImax, ssCdmax As Single
 
 
-        Dim NewBmp As Bitmap = New Bitmap(TempBmpNew)
-        TempBmpNew.Dispose()
+        Dim NewBmp As Bitmap = New Bitmap(oImage)
         If bCali Then
             rc = Zsize / 2
         End If
@@ -319,9 +313,6 @@ Partial Public Class Main
         H = 1
 
 
-        ' L is reused here as rc squared, but Ri already holds the squared 65/125 radius, so the
-        ' zone tests are unaffected.
-        L = rc * rc
         Dim x As BitmapBytes = New BitmapBytes(NewBmp)
 
         x.LockBitmap()

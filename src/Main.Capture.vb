@@ -6,7 +6,7 @@ Partial Public Class Main
         oImage = Image.FromHbitmap(HDL)
         PictureBox1.Image = oImage
 
-        Dim i As Integer, j As Integer, d33, d122 As Integer, nBri, nCon As Integer, cLast As String
+        Dim d33, d122 As Integer, nBri, nCon As Integer, cLast As String
         ' Analysis runs only when Zones is 1 and b640 is set. Brightness and contrast are saved
         ' here and written back once the analysed image has been saved.
         If Zones = 1 And b640 Then
@@ -68,11 +68,11 @@ Partial Public Class Main
 
         If Not IO.Directory.Exists(filePath) Then
             Dim folderMessage As String = "The folder '" & filePath & "' no longer exists. Please select a new folder to save the captured images."
-            Dim result As Microsoft.VisualBasic.MsgBoxResult = MsgBox(folderMessage, MsgBoxStyle.Exclamation, "ConnectorView")
+            MsgBox(folderMessage, MsgBoxStyle.Exclamation, "ConnectorView")
             FolderBrowserDialog1.Description = "Select a folder to save captured images:"
             Dim ioResult As DialogResult = FolderBrowserDialog1.ShowDialog()
             If ioResult = DialogResult.OK Then
-                FileListBox1.Path = (FolderBrowserDialog1.SelectedPath)
+                FileListBox1.Path = FolderBrowserDialog1.SelectedPath
                 filePath = FolderBrowserDialog1.SelectedPath
                 fileName_Path = IO.Path.Combine(filePath, fileBase & cLast & fileEXE)
             Else
@@ -98,7 +98,7 @@ Partial Public Class Main
             result = MsgBox(message, vbQuestion + vbCritical + vbYesNo, "ConnectorView")
             ' Yes falls through and the existing file is overwritten.
             If result = MsgBoxResult.No Then
-                Dim j1 As Integer, s(), s1 As String, fName As Object, bFoundz As Boolean
+                Dim j1 As Integer, fName As String()
                 With SaveFileDialog1
                     .CheckPathExists = True
                     ' Drops the four-character extension so the dialog proposes the bare name and
@@ -161,7 +161,6 @@ Partial Public Class Main
                             ' next capture continues from it.
                             cLast = Format(Val(Strings.Right(fileBase_NoNumber, n)), "0000")
                         End If
-                        Me.fileName_noPath = ""
                         Me.fileName_noPath = Me.fileBase & cLast & Me.fileEXE
                         Me.fileName0 = Me.filePath & Me.fileName_noPath
                         ' The image is saved under this four-digit name, which the list, the
@@ -288,7 +287,7 @@ Partial Public Class Main
     ''' snapshot. Naming, folder and overwrite handling follow the same steps as CaptureIt.
     ''' </summary>
     Public Sub CaptureIt1()
-        Dim i As Integer, cLast As String, fileName As String
+        Dim cLast As String, fileName As String
         If fileBase = fileBase0 Then
             cLast = Format(Val(Mid(fileName0, Len(fileName0) - 7, 4)) + 1, "0000")
         Else
@@ -302,11 +301,11 @@ Partial Public Class Main
         End If
         If Not IO.Directory.Exists(filePath) Then
             Dim folderMessage As String = "The folder '" & filePath & "' no longer exists. Please select a new folder to save the captured images."
-            Dim result As Microsoft.VisualBasic.MsgBoxResult = MsgBox(folderMessage, MsgBoxStyle.Exclamation, "ConnectorView")
+            MsgBox(folderMessage, MsgBoxStyle.Exclamation, "ConnectorView")
             FolderBrowserDialog1.Description = "Select a folder to save captured images:"
             Dim ioResult As DialogResult = FolderBrowserDialog1.ShowDialog()
             If ioResult = DialogResult.OK Then
-                FileListBox1.Path = (FolderBrowserDialog1.SelectedPath)
+                FileListBox1.Path = FolderBrowserDialog1.SelectedPath
                 filePath = FolderBrowserDialog1.SelectedPath
                 fileName = IO.Path.Combine(filePath, fileBase & cLast & fileEXE)
             Else
@@ -321,7 +320,7 @@ Partial Public Class Main
             Dim result As Microsoft.VisualBasic.MsgBoxResult
             result = MsgBox(message, vbQuestion + vbCritical + vbYesNo, "ConnectorView")
             If result = MsgBoxResult.No Then
-                Dim j1 As Integer, s(), s1 As String, fName As Object, bFoundz As Boolean
+                Dim j1 As Integer, fName As String()
                 With SaveFileDialog1
                     .CheckPathExists = True
                     .FileName = Strings.Left(fileName, Len(fileName) - 4)
@@ -373,7 +372,6 @@ Partial Public Class Main
                         Else
                             cLast = Format(Val(Strings.Right(fileBase_NoNumber, n)), "0000")
                         End If
-                        Me.fileName_noPath = ""
                         Me.fileName_noPath = Me.fileBase & cLast & Me.fileEXE
                         Me.fileName0 = Me.filePath & Me.fileName_noPath
                         fileName = Me.fileName0
@@ -396,7 +394,7 @@ Partial Public Class Main
 
 
         Me.fileName_noPath = fileBase & cLast & fileEXE
-        Dim extension As String, ImageFormat0 As System.Drawing.Imaging.ImageFormat
+        Dim ImageFormat0 As System.Drawing.Imaging.ImageFormat
         ' Any extension other than the four listed is saved as BMP data.
         ImageFormat0 = Drawing.Imaging.ImageFormat.Bmp
         Select Case fileEXE
@@ -563,14 +561,12 @@ Partial Public Class Main
     ''' </summary>
     Private Sub TestFocus()
         Dim SLast, SSTotal As Single
-        Dim Mon As Integer, RR As Integer, cc As Integer, bLast As Integer, i0 As Integer, nMon As Long, R00 As Integer
-        Dim b2 As Bitmap, LL As Boolean, I1 As Long
+        Dim RR As Integer, cc As Integer, bLast As Integer, nMon As Long, R00 As Integer
+        Dim b2 As Bitmap, I1 As Long
         Try
             I1 = AxVideoCap1.SnapShot2HBITMAP
             ' A handle of zero or less means no snapshot was taken, and the frame is skipped.
-            LL = I1 <= 0
-
-            If LL Then Exit Sub
+            If I1 <= 0 Then Exit Sub
         Catch ex As System.Windows.Forms.AxHost.InvalidActiveXStateException
             MsgBox("???")
             Exit Sub
@@ -581,8 +577,7 @@ Partial Public Class Main
 
         For cc = 320 To 330
             For RR = 150 To 300
-                Dim ss As Color = b2.GetPixel(cc, RR)
-                R00 = ss.R
+                R00 = b2.GetPixel(cc, RR).R
                 If RR > 150 Then
                     ' Squares the step between vertically adjacent pixels. Only steps above 14
                     ' levels count, since 15 squared is 225 and 14 squared is 196.
@@ -596,7 +591,7 @@ Partial Public Class Main
         ' nMon sums red over 11 × 151 = 1661 pixels, so a total under 1000 means an almost black
         ' image.
         If nMon < 1000 Then bBar = False
-        If i0 = 0 Then bPBar = False
+        bPBar = False
 
         sdiR = sdiR + SSTotal
         isdiR = isdiR + 1

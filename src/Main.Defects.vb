@@ -15,12 +15,9 @@ Partial Public Class Main
         Dim aL2 As Single
         Dim aL3 As Integer
         Dim usePen As New System.Drawing.Pen(System.Drawing.Color.Yellow, 1)
-        ' NewImage is a separate bitmap, so tImage can be disposed at once. All drawing goes onto
-        ' NewImage and never onto oImage.
-        Dim tImage = New Bitmap(oImage)
+        ' All drawing goes onto NewImage, a copy, and never onto oImage.
         Dim N1 As Integer
-        Dim NewImage As Bitmap = New Bitmap(tImage)
-        tImage.Dispose()
+        Dim NewImage As Bitmap = New Bitmap(oImage)
 
         Dim gPic As Graphics = Graphics.FromImage(NewImage)
 
@@ -542,8 +539,6 @@ Partial Public Class Main
             Else '----------------------------------------------------------------------------------------
                 'write the test information to the test images
                 Dim iFont1 As New Font("Arial Rounded MT Bold", 24)
-                Dim iFont2 As New Font("Arial", 10)
-                Dim iFont3 As New Font("Arial", 9)
                 Dim colorBrush As New SolidBrush(System.Drawing.Color.Black)
                 Dim Ft2Brush As SolidBrush = New SolidBrush(System.Drawing.Color.Red)
                 Dim Ft3Brush As SolidBrush = New SolidBrush(System.Drawing.Color.Blue)
@@ -802,7 +797,7 @@ Partial Public Class Main
                 cPoint.X = 560
                 TResult = Format(Now, "yyMMddHHmmss")
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                iFont1.Dispose() : iFont2.Dispose() : iFont3.Dispose() : font1.Dispose() : myfont.Dispose()
+                iFont1.Dispose() : font1.Dispose() : myfont.Dispose()
                 colorBrush.Dispose() : Ft2Brush.Dispose() : Ft3Brush.Dispose()
 
             End If

@@ -111,7 +111,7 @@ Partial Public Class Main
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         Dim Xc1, Yc1 As Single
         Dim k As Integer
-        Dim kZ, BB As String
+        Dim kZ As String
         Xc1 = 640 / PictureBox1.Width
         Yc1 = Xc1 * e.X
         Xc1 = Xc1 * e.Y
@@ -146,8 +146,7 @@ Partial Public Class Main
         Else
             kZ = "C"
         End If
-        BB = "Diameter=" & iDia(k) & "µm Width=" & iWidth(k) & "µm Zone=" & kZ
-        ToolStripStatusLabel1.Text = BB
+        ToolStripStatusLabel1.Text = "Diameter=" & iDia(k) & "µm Width=" & iWidth(k) & "µm Zone=" & kZ
     End Sub
 
     ''' <summary>
@@ -184,7 +183,7 @@ Partial Public Class Main
 
     Public Sub SaveReport()
         Dim Pic As Bitmap
-        Dim msg1, fstr, fstrExtent As String
+        Dim msg1, fstr As String
         Dim picX, picY, Wdth, Heigt As Integer
         Dim formatImage As System.Drawing.Imaging.ImageFormat
         If HLite <> 1 Then Exit Sub
@@ -374,9 +373,7 @@ Partial Public Class Main
         ' Any extension outside the four listed is written as BMP data.
         formatImage = System.Drawing.Imaging.ImageFormat.Bmp
 
-        fstrExtent = fileEXE
-
-        Select Case fstrExtent
+        Select Case fileEXE
             Case ".bmp"
                 formatImage = System.Drawing.Imaging.ImageFormat.Bmp
             Case ".jpg"
@@ -730,8 +727,8 @@ Partial Public Class Main
 
             ' The previous bitmaps are released, and the snapshot's handle once both are made.
             oImage.Dispose() : PictureBox1.Image.Dispose()
-            oImage = Bitmap.FromHbitmap(New IntPtr(HDL))
-            PictureBox1.Image = System.Drawing.Image.FromHbitmap(New IntPtr(HDL))
+            oImage = Bitmap.FromHbitmap(HDL)
+            PictureBox1.Image = System.Drawing.Image.FromHbitmap(HDL)
             DeleteObject(HDL)
             PictureBox1.Visible = True
             ToolStripStatusLabel1.Text = ""

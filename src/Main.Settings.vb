@@ -115,7 +115,7 @@ INITOPTION2_EXIT:
 
         Dim sAAA As String
         Dim fs1 As FileStream
-        Dim path1 As Object
+        Dim path1 As String()
         Dim tempText As String
         Dim j As Integer
         Dim filepath0 As String
@@ -549,7 +549,7 @@ INITOPTION2_EXIT:
 
     Public Sub VideoStart()
         strVideoInput = Options.cboVideoInput.SelectedItem
-        Dim temp As Integer, t As Integer
+        Dim t As Integer
         ' FindVideoInput returns -1 when the name is not found. In that case the current input is
         ' kept.
         t = AxVideoCap1.VideoInputs.FindVideoInput(strVideoInput)
@@ -557,7 +557,7 @@ INITOPTION2_EXIT:
             AxVideoCap1.VideoInput = CShort(t)
         End If
         ' The return value of Start is not checked, and pFinish is set to 1 regardless.
-        temp = AxVideoCap1.Start()
+        AxVideoCap1.Start()
         pFinish = 1
     End Sub
 

@@ -349,14 +349,11 @@ Partial Public Class Main
 	End Sub
 	
 	Public Sub DrawCirs() ' -- Original using thin line
-        Dim bmp As Bitmap
         Dim G As Graphics
         Dim cirBmp As Bitmap
         Dim p As Pen
         p = New Pen(System.Drawing.Color.Yellow, 1)
-        bmp = New Bitmap(oImage)
-        cirBmp = New System.Drawing.Bitmap(bmp)
-        bmp.Dispose()
+        cirBmp = New System.Drawing.Bitmap(oImage)
         G = Graphics.FromImage(cirBmp)
         Dim r1 As Integer
         Dim r7 As Integer
@@ -398,14 +395,11 @@ Partial Public Class Main
     ''' and 249 gives 124.
     ''' </summary>
     Public Sub DrawCirs2()  ' -- New Group Lines Touch
-        Dim bmp As Bitmap
         Dim Gr As Graphics
         Dim cirBmp As Bitmap
         Dim p As Pen
         p = New Pen(System.Drawing.Color.Yellow, 1)
-        bmp = New Bitmap(oImage)
-        cirBmp = New System.Drawing.Bitmap(bmp)
-        bmp.Dispose()
+        cirBmp = New System.Drawing.Bitmap(oImage)
         Gr = Graphics.FromImage(cirBmp)
         rc = Zsize / 2
         Dim r1 As Integer
@@ -601,7 +595,7 @@ Partial Public Class Main
             Dim topISum As Integer, bottomISum As Integer
             Dim yci As Integer
 
-            Dim InnerL As Object, InnerR As Object
+            Dim InnerL As Integer, InnerR As Integer
 
             leftN = 0
             rightN = 0

@@ -273,12 +273,12 @@ Partial Public Class Main
             ByVal e As System.EventArgs) _
                 Handles CheckForUpdateToolStripMenuItem.Click
 
-        Dim AutoUpdate_ As New CVAutoUpdate.CVAutoUpdate()
+        Dim updater As New CVAutoUpdate.CVAutoUpdate()
         Dim sFtpUrlSite As String = "ftp://ftp.updates.example/"
 
         ' A True result disposes the form and exits the program. A False result leaves the viewer
         ' open.
-        If AutoUpdate_.AutoUpdate(CommandLine, sFtpUrlSite) Then
+        If updater.AutoUpdate(CommandLine, sFtpUrlSite) Then
             Me.Dispose()
             Application.Exit()
         End If

@@ -6,12 +6,12 @@ Partial Public Class Main
         oImage = Image.FromHbitmap(HDL)
         PictureBox1.Image = oImage
 
-        Dim d33, d122 As Integer, nBri, nCon As Integer, cLast As String
+        Dim savedBri, savedCon As Integer, nBri, nCon As Integer, cLast As String
         ' Analysis runs only when Zones is 1 and b640 is set. Brightness and contrast are saved
         ' here and written back once the analysed image has been saved.
         If Zones = 1 And b640 Then
-            d33 = AxVideoCap1.Brightness.Value
-            d122 = AxVideoCap1.Contrast.Value
+            savedBri = AxVideoCap1.Brightness.Value
+            savedCon = AxVideoCap1.Contrast.Value
             Application.DoEvents()
             If bCMOS Then
                 nBri = 10 : nCon = 0
@@ -81,7 +81,7 @@ Partial Public Class Main
                 ' contrast, and the snapshot's handle is freed.
                 cLast = Format(Val(Mid(fileName0, Len(fileName0) - 7, 4)) + 1, "0000")
                 fileName0 = IO.Path.Combine(filePath, fileBase & cLast & fileEXE)
-                If Zones = 1 And b640 Then AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122
+                If Zones = 1 And b640 Then AxVideoCap1.Brightness.Value = savedBri : AxVideoCap1.Contrast.Value = savedCon
                 DeleteObject(HDL)
                 isCancel = True : Exit Sub
             End If
@@ -169,7 +169,7 @@ Partial Public Class Main
                     Else
                         isCancel = True
                         Timer1.Enabled = True
-                        If Zones = 1 And b640 Then AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122
+                        If Zones = 1 And b640 Then AxVideoCap1.Brightness.Value = savedBri : AxVideoCap1.Contrast.Value = savedCon
                         DeleteObject(HDL)
                         Exit Sub
                     End If
@@ -200,7 +200,7 @@ Partial Public Class Main
                 ' The image is saved unanalysed under the recorded name, and the camera's own
                 ' brightness and contrast come back.
                 oImage.Save(fileName_Path, GetImageFormat)
-                AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122 : DeleteObject(HDL)
+                AxVideoCap1.Brightness.Value = savedBri : AxVideoCap1.Contrast.Value = savedCon : DeleteObject(HDL)
                 ToolStripStatusLabel1.Text = "Last saved image: " & Me.fileName0
                 Timer1.Enabled = True : bPBar = False : lTime = DateAndTime.Timer : pMax = 0 : PBar1.Minimum = 80
                 Exit Sub
@@ -212,7 +212,7 @@ Partial Public Class Main
 
                 Dim intWidth As Integer = Form6.Width
                 Dim intHeight As Integer = Form6.Height
-                Dim ImageImg As New Bitmap(intWidth, intHeight)
+                Dim windowImage As New Bitmap(intWidth, intHeight)
 
 
                 Form6.Show() : bForm6 = True
@@ -223,18 +223,18 @@ Partial Public Class Main
                 ' client origin 8 px right of and 31 px below the window corner copies from (8, 31).
                 Form6.BringToFront() : Application.DoEvents() : Form6.Refresh()
                 Dim shown As Rectangle = Rectangle.Intersect(Form6.Bounds, Screen.FromControl(Form6).Bounds)
-                Graphics.FromImage(ImageImg).CopyFromScreen(shown.Location, shown.Location - New Size(Form6.Location), shown.Size)
+                Graphics.FromImage(windowImage).CopyFromScreen(shown.Location, shown.Location - New Size(Form6.Location), shown.Size)
                 intWidth = Form6.ClientSize.Width
                 intHeight = Form6.ClientSize.Height
-                Dim bitmap1 As New Bitmap(intWidth, intHeight)
+                Dim clientImage As New Bitmap(intWidth, intHeight)
                 Dim pointClientUpperLeft As New Point(0, 0)
                 pointClientUpperLeft = Form6.PointToScreen(pointClientUpperLeft)
                 Dim diffX As Integer = pointClientUpperLeft.X - Form6.Left
                 Dim diffY As Integer = pointClientUpperLeft.Y - Form6.Top
-                Dim graphics1 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bitmap1)
-                graphics1.DrawImage(ImageImg, 0, 0, New Rectangle(diffX, diffY, intWidth, intHeight), GraphicsUnit.Pixel)
-                bitmap1.Save(fileName_Path, GetImageFormat)
-                graphics1.Dispose() : bitmap1.Dispose() : ImageImg.Dispose()
+                Dim graphics1 As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(clientImage)
+                graphics1.DrawImage(windowImage, 0, 0, New Rectangle(diffX, diffY, intWidth, intHeight), GraphicsUnit.Pixel)
+                clientImage.Save(fileName_Path, GetImageFormat)
+                graphics1.Dispose() : clientImage.Dispose() : windowImage.Dispose()
             Else
 
                 PictureBox1.Image = AfterBmp
@@ -250,8 +250,8 @@ Partial Public Class Main
                 End If
             End If
 
-            AxVideoCap1.Brightness.Value = d33
-            AxVideoCap1.Contrast.Value = d122
+            AxVideoCap1.Brightness.Value = savedBri
+            AxVideoCap1.Contrast.Value = savedCon
             ' Resets the focus bar state so its peak is rebuilt from fresh frames after the
             ' analysis.
             Timer1.Enabled = True : bPBar = False : lTime = DateAndTime.Timer : pMax = 0 : PBar1.Minimum = 80
@@ -440,9 +440,9 @@ Partial Public Class Main
     ''' </summary>
     Private Sub FrozenIt()
         If Zones = 1 And b640 Then
-            Dim d33, d122 As Integer, nBri, nCon As Integer
-            d33 = AxVideoCap1.Brightness.Value
-            d122 = AxVideoCap1.Contrast.Value
+            Dim savedBri, savedCon As Integer, nBri, nCon As Integer
+            savedBri = AxVideoCap1.Brightness.Value
+            savedCon = AxVideoCap1.Contrast.Value
             Application.DoEvents()
             If bCMOS Then
                 nBri = 10 : nCon = 0
@@ -474,7 +474,7 @@ Partial Public Class Main
             Catch ex As Exception
                 fileName_noPath = "Failed to locate the test zone!"
                 PictureBox1.Image = Image.FromHbitmap(HDL)
-                AxVideoCap1.Brightness.Value = d33 : AxVideoCap1.Contrast.Value = d122 : DeleteObject(HDL)
+                AxVideoCap1.Brightness.Value = savedBri : AxVideoCap1.Contrast.Value = savedCon : DeleteObject(HDL)
                 ToolStripStatusLabel1.Text = "All or part of fiber core is out of the screen."
                 Exit Sub
             End Try
@@ -497,8 +497,8 @@ Partial Public Class Main
                 CloseAnaToolStripMenuItem.Enabled = True
 
                 'camera property to take care
-                AxVideoCap1.Brightness.Value = d33
-                AxVideoCap1.Contrast.Value = d122
+                AxVideoCap1.Brightness.Value = savedBri
+                AxVideoCap1.Contrast.Value = savedCon
             Else
                 PictureBox1.Image = AfterBmp : PictureBox1.Visible = True
                 ToolStripStatusLabel1.Text = "Frozen image"
@@ -508,8 +508,8 @@ Partial Public Class Main
                 Else : fileName_noPath = "Frozen"
                 End If
                 Application.DoEvents()
-                AxVideoCap1.Brightness.Value = d33
-                AxVideoCap1.Contrast.Value = d122
+                AxVideoCap1.Brightness.Value = savedBri
+                AxVideoCap1.Contrast.Value = savedCon
                 Application.DoEvents()
 
 
@@ -560,18 +560,18 @@ Partial Public Class Main
     ''' the snapshot must be at least 331 by 301 pixels.
     ''' </summary>
     Private Sub TestFocus()
-        Dim SLast, SSTotal As Single
-        Dim RR As Integer, cc As Integer, bLast As Integer, nMon As Long, R00 As Integer
-        Dim b2 As Bitmap, I1 As Long
+        Dim SStep, SSTotal As Single
+        Dim RR As Integer, cc As Integer, bLast As Integer, nRed As Long, R00 As Integer
+        Dim b2 As Bitmap, hFrame As Long
         Try
-            I1 = AxVideoCap1.SnapShot2HBITMAP
+            hFrame = AxVideoCap1.SnapShot2HBITMAP
             ' A handle of zero or less means no snapshot was taken, and the frame is skipped.
-            If I1 <= 0 Then Exit Sub
+            If hFrame <= 0 Then Exit Sub
         Catch ex As System.Windows.Forms.AxHost.InvalidActiveXStateException
             MsgBox("???")
             Exit Sub
         End Try
-        b2 = Image.FromHbitmap(I1)
+        b2 = Image.FromHbitmap(hFrame)
 
         SSTotal = 0
 
@@ -581,16 +581,16 @@ Partial Public Class Main
                 If RR > 150 Then
                     ' Squares the step between vertically adjacent pixels. Only steps above 14
                     ' levels count, since 15 squared is 225 and 14 squared is 196.
-                    SLast = (R00 - bLast) ^ 2
-                    If SLast > 200 Then SSTotal = SLast + SSTotal
+                    SStep = (R00 - bLast) ^ 2
+                    If SStep > 200 Then SSTotal = SStep + SSTotal
                 End If
-                bLast = R00 : nMon = nMon + R00
+                bLast = R00 : nRed = nRed + R00
             Next RR
         Next cc
 
-        ' nMon sums red over 11 × 151 = 1661 pixels, so a total under 1000 means an almost black
+        ' nRed sums red over 11 × 151 = 1661 pixels, so a total under 1000 means an almost black
         ' image.
-        If nMon < 1000 Then bBar = False
+        If nRed < 1000 Then bBar = False
         bPBar = False
 
         sdiR = sdiR + SSTotal
@@ -623,7 +623,7 @@ Partial Public Class Main
         Application.DoEvents()
 
         ' Both the bitmap copy and the GDI handle are released on every call.
-        b2.Dispose() : DeleteObject(I1)
+        b2.Dispose() : DeleteObject(hFrame)
 
     End Sub
 End Class

@@ -24,12 +24,10 @@ Partial Public Class Main
         Options.lbVideoDevice.Text = ""
         deviceName = "Missing"
         Dim dv As VIDEOCAPLib.Device
-        Dim s As String
 
         ' Indx counts every device, matched or not, so deviceNumber is the position in Devices.
         ' When several devices match, the last one wins.
         For Each dv In AxVideoCap1.Devices
-            s = dv.Name
             ' Strings.Left returns the whole name when it is shorter than the prefix, so short
             ' names compare without error. The "Camera" prefix also covers "Camera Obralia 200".
             If Strings.Left(dv.Name, 6) = "USB 28" Or dv.Name = "USB Video Adapter Video Capture" _

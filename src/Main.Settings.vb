@@ -63,7 +63,7 @@ INITOPTION2_EXIT:
         VB.SaveSetting("LVIC", "PARAS", "iMPO", CStr(iMPO))
         VB.SaveSetting("LVIC", "PARAS", "ReportType", CStr(ReportType))
 
-        Dim sAAA As String, x As Integer
+        Dim criteriaFile As String, x As Integer
         ' These flags are stored as "1" or "0" because the load code compares against "1". Any
         ' other stored text reads back as False.
         If bSummary = True Then
@@ -81,15 +81,15 @@ INITOPTION2_EXIT:
         ' match the path Form1_Load reads from. It is written only when Form1_Load read it, so a
         ' start without a probe leaves it as it was.
         If iCriteria(0) IsNot Nothing Then
-            sAAA = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Criteria.ini"
-            Dim objW_t As System.IO.StreamWriter
-            objW_t = My.Computer.FileSystem.OpenTextFileWriter(sAAA, False)
+            criteriaFile = Environment.CurrentDirectory & IO.Path.DirectorySeparatorChar & "Criteria.ini"
+            Dim writer As System.IO.StreamWriter
+            writer = My.Computer.FileSystem.OpenTextFileWriter(criteriaFile, False)
             ' Writes exactly 59 lines (indices 0 to 58) in the same order Form1_Load reads them.
             ' Changing the count or order on one side shifts every criterion on the other.
             For x = 0 To 58
-                objW_t.WriteLine(iCriteria(x))
+                writer.WriteLine(iCriteria(x))
             Next x
-            objW_t.Close()
+            writer.Close()
         End If
 
 
@@ -113,9 +113,9 @@ INITOPTION2_EXIT:
         bCali = False
         bAna = False
 
-        Dim sAAA As String
+        Dim sLine As String
         Dim fs1 As FileStream
-        Dim path1 As String()
+        Dim pathParts As String()
         Dim tempText As String
         Dim j As Integer
         Dim filepath0 As String
@@ -299,8 +299,8 @@ INITOPTION2_EXIT:
         End If
 
         Options.txtBase.Text = fileBase
-        path1 = Split(fileName0, IO.Path.DirectorySeparatorChar)
-        fileName_noPath = path1(path1.length - 1)
+        pathParts = Split(fileName0, IO.Path.DirectorySeparatorChar)
+        fileName_noPath = pathParts(pathParts.length - 1)
         ' Strips the 4 digits and the 4-character extension, so "IMAGE0000.bmp" becomes "IMAGE".
         ' The name must be at least 8 characters long, or Left gets a negative length and throws.
         fileBase0 = Microsoft.VisualBasic.Left(fileName_noPath, Len(fileName_noPath) - 8)
@@ -409,19 +409,19 @@ INITOPTION2_EXIT:
             Dim objReader As New StreamReader(fs1)
 
             For j = 0 To 58
-                sAAA = ""
+                sLine = ""
                 Try
                     ' At end of file ReadLine returns Nothing, which compares equal to "". A short
                     ' or blank file therefore falls back to the iCD default for each missing line.
-                    sAAA = objReader.ReadLine()
+                    sLine = objReader.ReadLine()
                 Catch ex As Exception
 
                 End Try
 
-                If sAAA = "" Then
+                If sLine = "" Then
                     iCriteria(j) = iCD(j)
                 Else
-                    iCriteria(j) = sAAA
+                    iCriteria(j) = sLine
                 End If
             Next j
 

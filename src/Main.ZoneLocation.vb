@@ -288,17 +288,17 @@ Partial Public Class Main
 	''' capped at 255.
 	''' </summary>
 	Private Sub Edge()
-        Dim choiceimage As Bitmap
-        Dim intTempResult As Integer, slope As Integer
+        Dim picture As Bitmap
+        Dim gradV As Integer, gradH As Integer
         Dim i As Integer
 		Dim j As Integer
-		Dim inum As Integer
+		Dim threshold As Integer
 		Dim row As Integer
 		Dim col As Integer
-        Dim g2 As Integer
+        Dim gradSum As Integer
         Dim imageBytes As BitmapBytes
-		choiceimage = New Bitmap(PictureBox1.Image)
-        imageBytes = New BitmapBytes(choiceimage)
+		picture = New Bitmap(PictureBox1.Image)
+        imageBytes = New BitmapBytes(picture)
 	
         imageBytes.LockBitmap()
         imed0 = imageBytes.MyBmpArray
@@ -311,14 +311,14 @@ Partial Public Class Main
                 If row = 479 Then row = 478
                 If col = 0 Then col = 1
                 If col = 639 Then col = 638
-                intTempResult = Math.Abs(imageBytes.MyBmpArray(row - 1, col - 1) + 2 * imageBytes.MyBmpArray(row - 1, col) + imageBytes.MyBmpArray(row - 1, col + 1) - imageBytes.MyBmpArray(row + 1, col - 1) - 2 * imageBytes.MyBmpArray(row + 1, col) - imageBytes.MyBmpArray(row + 1, col + 1))
-                slope = Math.Abs(imageBytes.MyBmpArray(row - 1, col - 1) + 2 * imageBytes.MyBmpArray(row, col - 1) + imageBytes.MyBmpArray(row + 1, col - 1) - imageBytes.MyBmpArray(row - 1, col + 1) - 2 * imageBytes.MyBmpArray(row, col + 1) - imageBytes.MyBmpArray(row + 1, col + 1))
-                If intTempResult >= slope Then
-                    If intTempResult > 255 Then intTempResult = 255
-                    imed(i, j) = intTempResult
+                gradV = Math.Abs(imageBytes.MyBmpArray(row - 1, col - 1) + 2 * imageBytes.MyBmpArray(row - 1, col) + imageBytes.MyBmpArray(row - 1, col + 1) - imageBytes.MyBmpArray(row + 1, col - 1) - 2 * imageBytes.MyBmpArray(row + 1, col) - imageBytes.MyBmpArray(row + 1, col + 1))
+                gradH = Math.Abs(imageBytes.MyBmpArray(row - 1, col - 1) + 2 * imageBytes.MyBmpArray(row, col - 1) + imageBytes.MyBmpArray(row + 1, col - 1) - imageBytes.MyBmpArray(row - 1, col + 1) - 2 * imageBytes.MyBmpArray(row, col + 1) - imageBytes.MyBmpArray(row + 1, col + 1))
+                If gradV >= gradH Then
+                    If gradV > 255 Then gradV = 255
+                    imed(i, j) = gradV
                 Else
-                    If slope > 255 Then slope = 255
-                    imed(i, j) = slope
+                    If gradH > 255 Then gradH = 255
+                    imed(i, j) = gradH
                 End If
             Next j
         Next i
@@ -326,17 +326,17 @@ Partial Public Class Main
 
         For i = 0 To 479
             For j = 0 To 639
-                g2 = g2 + imed(i, j)
+                gradSum = gradSum + imed(i, j)
             Next j
         Next i
         ' The threshold is the mean gradient plus 70; a mean of 12 gives 82. The sum fits an
         ' Integer, since 480 * 640 * 255 is about 78 million.
-        inum = g2 / (480 * 640) + 70
+        threshold = gradSum / (480 * 640) + 70
         For i = 0 To 479
             For j = 0 To 639
                 ' After this pass imed holds only 0 or 1, which CirLocated1 counts directly. Edge
                 ' pixels are also set to 255 in the locked bitmap array.
-                If imed(i, j) > inum Then
+                If imed(i, j) > threshold Then
                     imed(i, j) = 1
                     imageBytes.MyBmpArray(i, j) = 255
                 Else
@@ -344,7 +344,7 @@ Partial Public Class Main
                 End If
             Next j
         Next i
-        choiceimage.Dispose()
+        picture.Dispose()
 		
 	End Sub
 	
@@ -355,35 +355,35 @@ Partial Public Class Main
         p = New Pen(System.Drawing.Color.Yellow, 1)
         cirBmp = New System.Drawing.Bitmap(oImage)
         G = Graphics.FromImage(cirBmp)
-        Dim r1 As Integer
-        Dim r7 As Integer
-        Dim r10 As Integer
+        Dim pSradius As Integer
+        Dim pCradius As Integer
+        Dim pBradius As Integer
         ' Ring radii are scaled against a reference radius of 125. At rc = 125 they are 9, 25, 65,
         ' 120, 130 and 250. At rc = 100, Int floors them to 7, 20, 52, 96, 104 and 200.
-        r1 = Int(rc * 9 / 125)
-        r7 = Int(rc * 25 / 125)
-        Dim r12 As Integer
-        r12 = Int(rc * 65 / 125)
-        r10 = Int(rc * 120 / 125)
-        Dim r9 As Integer
-        r9 = Int(rc * 130 / 125)
-        Dim r11 As Integer
-        r11 = 2 * rc
+        pSradius = Int(rc * 9 / 125)
+        pCradius = Int(rc * 25 / 125)
+        Dim pAradius As Integer
+        pAradius = Int(rc * 65 / 125)
+        pBradius = Int(rc * 120 / 125)
+        Dim pBradius1 As Integer
+        pBradius1 = Int(rc * 130 / 125)
+        Dim pKradius As Integer
+        pKradius = 2 * rc
 
         p.Color = System.Drawing.Color.Yellow
-        ' MMode 1 replaces the two inner rings with the single r12 ring. The outer rings are drawn
-        ' in either mode.
+        ' MMode 1 replaces the two inner rings with the single pAradius ring. The outer rings are
+        ' drawn in either mode.
         If MMode = 1 Then
-            G.DrawEllipse(p, yc - r12, xc - r12, 2 * r12, 2 * r12)
+            G.DrawEllipse(p, yc - pAradius, xc - pAradius, 2 * pAradius, 2 * pAradius)
         Else
-            G.DrawEllipse(p, yc - r1, xc - r1, 2 * r1, 2 * r1)
-            G.DrawEllipse(p, yc - r7, xc - r7, 2 * r7, 2 * r7)
+            G.DrawEllipse(p, yc - pSradius, xc - pSradius, 2 * pSradius, 2 * pSradius)
+            G.DrawEllipse(p, yc - pCradius, xc - pCradius, 2 * pCradius, 2 * pCradius)
         End If
         p.Color = System.Drawing.Color.Green
-        G.DrawEllipse(p, yc - r10, xc - r10, 2 * r10, 2 * r10)
-        G.DrawEllipse(p, yc - r9, xc - r9, 2 * r9, 2 * r9)
+        G.DrawEllipse(p, yc - pBradius, xc - pBradius, 2 * pBradius, 2 * pBradius)
+        G.DrawEllipse(p, yc - pBradius1, xc - pBradius1, 2 * pBradius1, 2 * pBradius1)
         p.Color = System.Drawing.Color.Blue
-        G.DrawEllipse(p, yc - r11, xc - r11, 2 * r11, 2 * r11)
+        G.DrawEllipse(p, yc - pKradius, xc - pKradius, 2 * pKradius, 2 * pKradius)
         G.Dispose() : p.Dispose()
         AfterBmp = cirBmp
         PictureBox1.Image = AfterBmp
@@ -402,32 +402,32 @@ Partial Public Class Main
         cirBmp = New System.Drawing.Bitmap(oImage)
         Gr = Graphics.FromImage(cirBmp)
         rc = Zsize / 2
-        Dim r1 As Integer
-        Dim r7 As Integer
-        Dim r10 As Integer
-        r1 = Int(rc * 9 / 125)
-        r7 = Int(rc * 25 / 125)
-        Dim r12 As Integer
-        r12 = Int(rc * 65 / 125)
-        r10 = Int(rc * 120 / 125)
-        Dim r9 As Integer
-        r9 = Int(rc * 130 / 125)
-        Dim r11 As Integer
-        r11 = 2 * rc
+        Dim pSradius As Integer
+        Dim pCradius As Integer
+        Dim pBradius As Integer
+        pSradius = Int(rc * 9 / 125)
+        pCradius = Int(rc * 25 / 125)
+        Dim pAradius As Integer
+        pAradius = Int(rc * 65 / 125)
+        pBradius = Int(rc * 120 / 125)
+        Dim pBradius1 As Integer
+        pBradius1 = Int(rc * 130 / 125)
+        Dim pKradius As Integer
+        pKradius = 2 * rc
 
         If bMPO Then p.Color = System.Drawing.Color.OrangeRed Else p.Color = System.Drawing.Color.Yellow
         If MMode = 1 Then
-            Gr.DrawEllipse(p, yc - r12, xc - r12, 2 * r12, 2 * r12)
+            Gr.DrawEllipse(p, yc - pAradius, xc - pAradius, 2 * pAradius, 2 * pAradius)
         Else
-            Gr.DrawEllipse(p, yc - r1, xc - r1, 2 * r1, 2 * r1)
-            Gr.DrawEllipse(p, yc - r7, xc - r7, 2 * r7, 2 * r7)
+            Gr.DrawEllipse(p, yc - pSradius, xc - pSradius, 2 * pSradius, 2 * pSradius)
+            Gr.DrawEllipse(p, yc - pCradius, xc - pCradius, 2 * pCradius, 2 * pCradius)
         End If
         p.Color = System.Drawing.Color.Green
 
-        Gr.DrawEllipse(p, yc - r10, xc - r10, 2 * r10, 2 * r10)
-        Gr.DrawEllipse(p, yc - r9, xc - r9, 2 * r9, 2 * r9)
+        Gr.DrawEllipse(p, yc - pBradius, xc - pBradius, 2 * pBradius, 2 * pBradius)
+        Gr.DrawEllipse(p, yc - pBradius1, xc - pBradius1, 2 * pBradius1, 2 * pBradius1)
         p.Color = System.Drawing.Color.Blue
-        Gr.DrawEllipse(p, yc - r11, xc - r11, 2 * r11, 2 * r11)
+        Gr.DrawEllipse(p, yc - pKradius, xc - pKradius, 2 * pKradius, 2 * pKradius)
         Gr.Dispose() : p.Dispose()
 
         AfterBmp = cirBmp
@@ -443,25 +443,25 @@ Partial Public Class Main
     Private Sub CirLocated1()
         Dim iprofile(480) As Boolean
         Dim iprofile1(640) As Boolean
-        Dim loc1(639) As Integer
-        Dim loc1x(500) As Integer
-        Dim loc11x(640) As Integer
-        Dim loc1y(480) As Integer
+        Dim edgeCols(639) As Integer
+        Dim edgeRows(500) As Integer
+        Dim colVotes(640) As Integer
+        Dim rowVotes(480) As Integer
 		Dim isum As Integer
-		Dim iyu As Integer
-		Dim ixu As Integer
+		Dim edgeTotal As Integer
+		Dim crowdedCols As Integer
 		Dim iy As Integer
 		Dim ix As Integer
-		Dim iy2 As Integer
+		Dim crowdedRows As Integer
 		Dim isumx As Integer
-		Dim temp1 As Integer
-		Dim ledge1 As Integer
+		Dim colPeak As Integer
+		Dim rowPeak As Integer
         Dim i As Integer
         Dim j As Integer
         Dim n As Integer
 		Dim istep As Integer
-		iyu = 0
-		ixu = 0
+		edgeTotal = 0
+		crowdedCols = 0
 		' The loop body runs once, because every path ends in Exit Do or Exit Sub. Exit Do only
 		' gives an early way out.
 		Do 
@@ -470,29 +470,29 @@ Partial Public Class Main
                 For ix = 0 To 639
                     isumx = isumx + imed(iy, ix)
                 Next ix
-                iyu = iyu + isumx
+                edgeTotal = edgeTotal + isumx
 
-                ' A row with 40 or more edge pixels is marked as crowded and counted in iy2. Its
-                ' pixels are left out of the vertical voting below.
+                ' A row with 40 or more edge pixels is marked as crowded and counted in
+                ' crowdedRows. Its pixels are left out of the vertical voting below.
                 If isumx >= 40 Then
-                    iy2 = iy2 + 1
+                    crowdedRows = crowdedRows + 1
                     iprofile(iy) = True
                 Else
                     iprofile(iy) = False
                 End If
             Next iy
-            If iyu = 0 Then
+            If edgeTotal = 0 Then
                 ErrCode = 31
                 FindC()
                 Exit Sub
             End If
             ' At 2% or more, about 6144 of the 307200 pixels, the image has too many edges.
-            If iyu / (640 * 480) >= 0.02 Then
+            If edgeTotal / (640 * 480) >= 0.02 Then
                 ErrCode = 32
                 FindC()
                 Exit Sub
             End If
-			If iy2 >= 40 Then
+			If crowdedRows >= 40 Then
                 ErrCode = 33
 				FindC()
 				Exit Sub
@@ -504,13 +504,13 @@ Partial Public Class Main
                     isum = isum + imed(iy, ix)
                 Next iy
                 If isum >= 40 Then
-                    ixu = ixu + 1
+                    crowdedCols = crowdedCols + 1
                     iprofile1(ix) = True
                 Else
                     iprofile1(ix) = False
                 End If
             Next ix
-            If ixu >= 40 Then
+            If crowdedCols >= 40 Then
                 ErrCode = 34
                 FindC()
                 Exit Sub
@@ -523,20 +523,20 @@ Partial Public Class Main
                 n = 0
                 For ix = 1 To 639
                     If imed(iy, ix) = 1 And Not iprofile1(ix) Then
-                        loc1(n) = ix
+                        edgeCols(n) = ix
                         n = n + 1
                     End If
                 Next ix
                 If n > 1 Then
                     For i = 0 To n - 2
                         For j = i + 1 To n - 1
-                            istep = Int((loc1(i) + loc1(j)) / 2)
+                            istep = Int((edgeCols(i) + edgeCols(j)) / 2)
                             ' The midpoint must lie between 91 and 547. This keeps the neighbour
                             ' votes at plus or minus one inside the array.
                             If istep > 90 And istep < 640 - 92 Then
-                                loc11x(istep) = loc11x(istep) + 1
-                                loc11x(istep - 1) = loc11x(istep - 1) + 1
-                                loc11x(istep + 1) = loc11x(istep + 1) + 1
+                                colVotes(istep) = colVotes(istep) + 1
+                                colVotes(istep - 1) = colVotes(istep - 1) + 1
+                                colVotes(istep + 1) = colVotes(istep + 1) + 1
                             End If
                         Next j
                     Next i
@@ -546,18 +546,18 @@ Partial Public Class Main
                 n = 0
                 For iy = 1 To 479
                     If imed(iy, ix) = 1 And Not iprofile(iy) Then
-                        loc1x(n) = iy
+                        edgeRows(n) = iy
                         n = n + 1
                     End If
                 Next iy
                 If n > 1 Then
                     For i = 0 To n - 2
                         For j = i + 1 To n - 1
-                            istep = Int((loc1x(i) + loc1x(j)) / 2)
+                            istep = Int((edgeRows(i) + edgeRows(j)) / 2)
                             If istep > 90 And istep < 480 - 92 Then
-                                loc1y(istep) = loc1y(istep) + 1
-                                loc1y(istep - 1) = loc1y(istep - 1) + 1
-                                loc1y(istep + 1) = loc1y(istep + 1) + 1
+                                rowVotes(istep) = rowVotes(istep) + 1
+                                rowVotes(istep - 1) = rowVotes(istep - 1) + 1
+                                rowVotes(istep + 1) = rowVotes(istep + 1) + 1
                             End If
                         Next j
                     Next i
@@ -567,21 +567,21 @@ Partial Public Class Main
             ' The strict > keeps the first maximum on ties. The peak is searched only in rows 90
             ' to 389 and columns 90 to 549.
             For iy = 90 To 389
-                If loc1y(iy) > ledge1 Then
-					ledge1 = loc1y(iy)
+                If rowVotes(iy) > rowPeak Then
+					rowPeak = rowVotes(iy)
 					xc = iy 'Output of CirLocated1()
 					
 				End If
 			Next iy
 			
 			For ix = 90 To 549
-                If loc11x(ix) > temp1 Then
-                    temp1 = loc11x(ix)
+                If colVotes(ix) > colPeak Then
+                    colPeak = colVotes(ix)
                     yc = ix 'Output of CirLocated1()
                 End If
             Next ix
             ' Fewer than 40 votes on either axis means no circle is clear enough to use.
-            If ledge1 < 40 Or temp1 < 40 Then
+            If rowPeak < 40 Or colPeak < 40 Then
                 ErrCode = 35
                 FindC()
                 Exit Do
@@ -593,7 +593,7 @@ Partial Public Class Main
             Dim leftISum As Integer, rightISum As Integer
             Dim topN As Integer, bottomN As Integer
             Dim topISum As Integer, bottomISum As Integer
-            Dim yci As Integer
+            Dim rGuess As Integer
 
             Dim InnerL As Integer, InnerR As Integer
 
@@ -624,7 +624,7 @@ Partial Public Class Main
             ' If either side has no hits, the same measurement is taken down the centre column
             ' instead. If that also fails, ErrCode 36 is set.
             If leftN <> 0 And rightN <> 0 Then
-                yci = ((rightISum / rightN - leftISum / leftN) / 2)
+                rGuess = ((rightISum / rightN - leftISum / leftN) / 2)
             Else
                 topN = 0
                 bottomN = 0
@@ -641,7 +641,7 @@ Partial Public Class Main
                     End If
                 Next iy
                 If topN <> 0 And bottomN <> 0 Then
-                    yci = ((bottomISum / bottomN - topISum / topN) / 2)
+                    rGuess = ((bottomISum / bottomN - topISum / topN) / 2)
                 Else
                     ErrCode = 36
                     FindC()
@@ -650,29 +650,29 @@ Partial Public Class Main
             End If
             'C1-----------------------------------------------------------
             'Find Start R & Zsize
-            Dim i1 As Double
-            Dim slope As Integer
+            Dim pi As Double
+            Dim hits As Integer
             Dim atempx As Integer
             Dim atempy As Integer
             Dim iz As Integer
             imax = 0
-            i1 = 3.1415926535
+            pi = 3.1415926535
             ' Radii within 2 of the guess are tried by counting edge pixels at 360 one-degree
             ' samples on each circle. The radius with the most hits wins. Samples falling outside
             ' 480 by 640 are skipped.
-            For iz = yci - 2 To yci + 2 Step 1
-                slope = 0
+            For iz = rGuess - 2 To rGuess + 2 Step 1
+                hits = 0
                 For i = 0 To 359
-                    atempx = xc + Math.Round(iz * Math.Sin(2 * i1 * i / 360)) + 1
-                    atempy = yc + Math.Round(iz * Math.Cos(2 * i1 * i / 360)) + 1
+                    atempx = xc + Math.Round(iz * Math.Sin(2 * pi * i / 360)) + 1
+                    atempy = yc + Math.Round(iz * Math.Cos(2 * pi * i / 360)) + 1
 
                     If atempx >= 0 And atempx <= 479 And atempy >= 0 And atempy <= 639 Then
-                        slope = slope + imed(atempx, atempy)
+                        hits = hits + imed(atempx, atempy)
                     End If
                 Next i
 
-                If slope > imax Then
-                    imax = slope
+                If hits > imax Then
+                    imax = hits
                     rc = iz
                 End If
             Next iz

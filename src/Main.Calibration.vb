@@ -7,8 +7,8 @@ Partial Public Class Main
     'Fine tuning of opening zone to the white background center
     Private Sub FindC()
         Dim xs, ys As Integer
-        Dim I, j, LowY, HiX, HiY As Integer
-        Dim k, m, n, a, HiYY As Integer
+        Dim I, j, LastY, StripX, StripY As Integer
+        Dim k, m, n, a, StripEnd As Integer
         Dim Lum0, LumMin As Long
         Dim R1, w As Integer
         If Zsize = 0 Then Zsize = 200
@@ -22,24 +22,24 @@ Partial Public Class Main
         ' Zsize, m = 195 and n = 444, so the last strip ends at column 638.
         For j = 1 To n Step 2
             Lum0 = 0
-            HiYY = j + m - 1
-            For I = j To HiYY
+            StripEnd = j + m - 1
+            For I = j To StripEnd
                 For a = 1 To 479
                     Lum0 += imed0(a, I)
                 Next
             Next
             If Lum0 < LumMin Then
                 LumMin = Lum0
-                HiX = j
+                StripX = j
             End If
         Next
 
         LumMin = 100000000
-        LowY = 479 - m
-        For k = 1 To LowY Step 2
+        LastY = 479 - m
+        For k = 1 To LastY Step 2
             Lum0 = 0
             ' The row search only sums inside the chosen strip, trimmed by 5 columns on each side.
-            For I = HiX + 5 To HiX + m - 5
+            For I = StripX + 5 To StripX + m - 5
                 For j = k To k + m - 1
                     Lum0 += imed0(j, I)
                 Next
@@ -47,7 +47,7 @@ Partial Public Class Main
             Next
             If Lum0 < LumMin Then
                 LumMin = Lum0
-                HiY = k
+                StripY = k
             End If
         Next
 
@@ -58,8 +58,8 @@ Partial Public Class Main
         rc = Zsize / 2
         ' Refinement tests a 5 x 5 neighbourhood around the coarse centre. Each candidate is
         ' scored by the ring of radii rc - 5 to rc.
-        For j = HiY + rc - 2 To HiY + rc + 2
-            For I = HiX + rc - 2 To HiX + rc + 2
+        For j = StripY + rc - 2 To StripY + rc + 2
+            For I = StripX + rc - 2 To StripX + rc + 2
                 Lum0 = 0
                 For w = rc - 5 To rc
 
@@ -313,9 +313,9 @@ Partial Public Class Main
         H = 1
 
 
-        Dim x As BitmapBytes = New BitmapBytes(NewBmp)
+        Dim imageBytes As BitmapBytes = New BitmapBytes(NewBmp)
 
-        x.LockBitmap()
+        imageBytes.LockBitmap()
         Avgi = 0
         Avgc = 0
         Avgv = 0
@@ -330,22 +330,22 @@ Partial Public Class Main
 
                 If MMode = 1 Then
                     If H < Ri Then
-                        Avgi += x.MyBmpArray(P, Q)
+                        Avgi += imageBytes.MyBmpArray(P, Q)
                         ti += 1
                     End If
                     If H < Rt And H > Ri Then
-                        Avgc += x.MyBmpArray(P, Q)
+                        Avgc += imageBytes.MyBmpArray(P, Q)
                         ta += 1
                     End If
 
 
                 Else
                     If H < Tt Then
-                        Avgi += x.MyBmpArray(P, Q)
+                        Avgi += imageBytes.MyBmpArray(P, Q)
                         ti += 1
                     End If
                     If H < Rt And H > Tt Then
-                        Avgc += x.MyBmpArray(P, Q)
+                        Avgc += imageBytes.MyBmpArray(P, Q)
                         ta += 1
                     End If
 
@@ -355,7 +355,7 @@ Partial Public Class Main
                 ' The background ring runs from 1.04 rc to 2 rc. Its mean Avgv is used by the Rt6
                 ' test.
                 If H > Rb And H < Rl Then
-                    Avgv += x.MyBmpArray(P, Q)
+                    Avgv += imageBytes.MyBmpArray(P, Q)
                     tc += 1
                 End If
             Next
@@ -367,12 +367,12 @@ Partial Public Class Main
         Avgi = Avgi / ti
         Avgc = Avgc / ta
         Avgv = Avgv / tc
-        ' Rows stop at 478 and columns at 638 so that P + 1 and Q + 1 stay inside the 480 x 640
+        ' Rows stop at 478 and columns at 638 so that P + 1 and Q + 1 stay inside the 480 imageBytes 640
         ' arrays.
         For P = 1 To 478
             For Q = 1 To 638
 
-                imed3(P, Q) = x.MyBmpArray(P, Q)
+                imed3(P, Q) = imageBytes.MyBmpArray(P, Q)
                 ' Every pixel starts as 1 (pass). Any failed test below sets it to 0, and nothing
                 ' sets it back.
                 imed0(P, Q) = 1
@@ -380,11 +380,11 @@ Partial Public Class Main
 
                 ' H > 0 excludes only the exact centre pixel.
                 If H > 0 Then
-                    Lum0 = x.MyBmpArray(P, Q)
-                    Lum1 = x.MyBmpArray(P - 1, Q)
-                    Lum2 = x.MyBmpArray(P + 1, Q)
-                    Lum3 = x.MyBmpArray(P, Q - 1)
-                    Lum4 = x.MyBmpArray(P, Q + 1)
+                    Lum0 = imageBytes.MyBmpArray(P, Q)
+                    Lum1 = imageBytes.MyBmpArray(P - 1, Q)
+                    Lum2 = imageBytes.MyBmpArray(P + 1, Q)
+                    Lum3 = imageBytes.MyBmpArray(P, Q - 1)
+                    Lum4 = imageBytes.MyBmpArray(P, Q + 1)
 
 
                     ' These are relative differences against the centre pixel. For example, 100

@@ -9,14 +9,14 @@ Partial Public Class Main
     Public Sub DrawCirs1()
         Dim EndPnt1, EndPnt2, EndPnt3, EndPnt4 As Integer
         Dim EndPnt5, EndPnt6, EndPnt7, EndPnt8, xIndex As Integer
-        Dim A, B, C, Slope, ScratchL, ScratchW, Ap As Single
-        Dim i, x, y, xPoint, PNum As Integer
-        Dim aL1() As Integer
-        Dim aL2 As Single
-        Dim aL3 As Integer
+        Dim A, B, C, Slope, ScratchWidth, ScratchLow, Ap As Single
+        Dim i, x, y, defectNo, PNum As Integer
+        Dim Spans() As Integer
+        Dim Diameter As Single
+        Dim LongPair As Integer
         Dim usePen As New System.Drawing.Pen(System.Drawing.Color.Yellow, 1)
         ' All drawing goes onto NewImage, a copy, and never onto oImage.
-        Dim N1 As Integer
+        Dim area As Integer
         Dim NewImage As Bitmap = New Bitmap(oImage)
 
         Dim gPic As Graphics = Graphics.FromImage(NewImage)
@@ -24,7 +24,7 @@ Partial Public Class Main
         Dim pSradius, pCradius, pAradius, pBradius, pBradius1, pKradius As Integer
         Dim myfont As Font
         Dim font1 As Font
-        Dim yStart1, xStart As Integer
+        Dim TextTop, LineStep As Integer
 
         Dim TResult As String
 
@@ -94,9 +94,9 @@ Partial Public Class Main
                     iP = 0
                     ' A result of 1 or more is stored as that region's area in iArea, and the
                     ' region gets the next index starting at 1. A result of 0 takes no index.
-                    N1 = PSize(x, y, xIndex)
-                    If N1 >= 1 Then
-                        iArea(xIndex) = N1
+                    area = PSize(x, y, xIndex)
+                    If area >= 1 Then
+                        iArea(xIndex) = area
                         xIndex = xIndex + 1
                     End If
                 Next y
@@ -106,7 +106,7 @@ Partial Public Class Main
             pCount = xIndex - 1
             bCount = True
             'draw cirs on defect
-            ReDim aL1(6)
+            ReDim Spans(6)
             ' ASD uses indexes 0-3, BSD 0-4 and DSD 0-2. All are cleared so that counts from an
             ' earlier image are not added in.
             For i = 0 To 4
@@ -118,36 +118,36 @@ Partial Public Class Main
             For xIndex = 1 To pCount
                 ' Squared distances between each of the six pairs of the defect's four stored
                 ' points. Only their order matters until the square root below.
-                aL1(1) = (iXY(xIndex, 1) - iXY(xIndex, 3)) ^ 2 + (iXY(xIndex, 2) - iXY(xIndex, 4)) ^ 2
-                aL1(2) = (iXY(xIndex, 1) - iXY(xIndex, 5)) ^ 2 + (iXY(xIndex, 2) - iXY(xIndex, 6)) ^ 2
-                aL1(3) = (iXY(xIndex, 1) - iXY(xIndex, 7)) ^ 2 + (iXY(xIndex, 2) - iXY(xIndex, 8)) ^ 2
-                aL1(4) = (iXY(xIndex, 3) - iXY(xIndex, 5)) ^ 2 + (iXY(xIndex, 4) - iXY(xIndex, 6)) ^ 2
-                aL1(5) = (iXY(xIndex, 3) - iXY(xIndex, 7)) ^ 2 + (iXY(xIndex, 4) - iXY(xIndex, 8)) ^ 2
-                aL1(6) = (iXY(xIndex, 5) - iXY(xIndex, 7)) ^ 2 + (iXY(xIndex, 6) - iXY(xIndex, 8)) ^ 2
-                ' Only a strictly larger distance replaces aL2. If all six distances are zero, aL3
-                ' keeps its value from the previous defect (0 for the first one), and the Select
-                ' below then leaves the EndPnt values unchanged.
-                aL2 = 0
+                Spans(1) = (iXY(xIndex, 1) - iXY(xIndex, 3)) ^ 2 + (iXY(xIndex, 2) - iXY(xIndex, 4)) ^ 2
+                Spans(2) = (iXY(xIndex, 1) - iXY(xIndex, 5)) ^ 2 + (iXY(xIndex, 2) - iXY(xIndex, 6)) ^ 2
+                Spans(3) = (iXY(xIndex, 1) - iXY(xIndex, 7)) ^ 2 + (iXY(xIndex, 2) - iXY(xIndex, 8)) ^ 2
+                Spans(4) = (iXY(xIndex, 3) - iXY(xIndex, 5)) ^ 2 + (iXY(xIndex, 4) - iXY(xIndex, 6)) ^ 2
+                Spans(5) = (iXY(xIndex, 3) - iXY(xIndex, 7)) ^ 2 + (iXY(xIndex, 4) - iXY(xIndex, 8)) ^ 2
+                Spans(6) = (iXY(xIndex, 5) - iXY(xIndex, 7)) ^ 2 + (iXY(xIndex, 6) - iXY(xIndex, 8)) ^ 2
+                ' Only a strictly larger distance replaces Diameter. If all six distances are zero,
+                ' LongPair keeps its value from the previous defect (0 for the first one), and the
+                ' Select below then leaves the EndPnt values unchanged.
+                Diameter = 0
                 For PNum = 1 To 6
-                    If aL1(PNum) > aL2 Then
-                        aL2 = aL1(PNum)
-                        aL3 = PNum
+                    If Spans(PNum) > Diameter Then
+                        Diameter = Spans(PNum)
+                        LongPair = PNum
                     End If
                 Next PNum
 
-                aL2 = Math.Sqrt(aL2)
+                Diameter = Math.Sqrt(Diameter)
                 ' Converts the longest span from pixels to the diameter stored in iDia, with rc
                 ' pixels taken as 125 units. Example: rc = 250 and a span of 40 px gives 40 * 125
-                ' / 250 / 2 = 10.0. Values below 1 are raised to 1, so aL2 is never below 1 from
-                ' here on.
-                aL2 = aL2 * 125 / rc / 2
-                If aL2 < 1 Then aL2 = 1
-                iDia(xIndex) = Format(aL2, "0.0")
+                ' / 250 / 2 = 10.0. Values below 1 are raised to 1, so Diameter is never below 1
+                ' from here on.
+                Diameter = Diameter * 125 / rc / 2
+                If Diameter < 1 Then Diameter = 1
+                iDia(xIndex) = Format(Diameter, "0.0")
 
 
                 ' Reorders the four points so that EndPnt1-4 are the two farthest apart, which is
                 ' the long axis. EndPnt5-8 are the other two points, used to measure width.
-                Select Case aL3
+                Select Case LongPair
                     Case 1
                         EndPnt1 = iXY(xIndex, 1)
                         EndPnt2 = iXY(xIndex, 2)
@@ -216,13 +216,13 @@ Partial Public Class Main
                         B = EndPnt6
                         C = EndPnt8
                     End If
-                    ScratchL = A
-                    If B > ScratchL Then ScratchL = B
-                    If C > ScratchL Then ScratchL = C
-                    ScratchW = A
-                    If B < ScratchW Then ScratchW = B
-                    If C < ScratchW Then ScratchW = C
-                    ScratchL = ScratchL - ScratchW
+                    ScratchWidth = A
+                    If B > ScratchWidth Then ScratchWidth = B
+                    If C > ScratchWidth Then ScratchWidth = C
+                    ScratchLow = A
+                    If B < ScratchLow Then ScratchLow = B
+                    If C < ScratchLow Then ScratchLow = C
+                    ScratchWidth = ScratchWidth - ScratchLow
                 Else
                     ' In VB, "/" is floating division, so Slope keeps its fraction. Each point
                     ' then gets the intercept of a line parallel to the long axis through it. The
@@ -233,30 +233,30 @@ Partial Public Class Main
                     A = EndPnt2 - Slope * EndPnt1
                     B = EndPnt6 - Slope * EndPnt5
                     C = EndPnt8 - Slope * EndPnt7
-                    ScratchL = A
-                    If B > ScratchL Then ScratchL = B
-                    If C > ScratchL Then ScratchL = C
-                    ScratchW = A
-                    If B < ScratchW Then ScratchW = B
-                    If C < ScratchW Then ScratchW = C
+                    ScratchWidth = A
+                    If B > ScratchWidth Then ScratchWidth = B
+                    If C > ScratchWidth Then ScratchWidth = C
+                    ScratchLow = A
+                    If B < ScratchLow Then ScratchLow = B
+                    If C < ScratchLow Then ScratchLow = C
 
                     ' For EndPnt1 > 0, EndPnt2 - A equals Slope * EndPnt1, so EndPnt1 / Ap is 1 /
                     ' Sqrt(1 + Slope^2). That factor turns the vertical spread of the intercepts
                     ' into the perpendicular width. Example: slope 1 with an intercept spread of 4
                     ' px gives 4 / 1.414, about 2.83 px.
                     Ap = Math.Sqrt(EndPnt1 * EndPnt1 + (EndPnt2 - A) ^ 2)
-                    ScratchL = (ScratchL - ScratchW) * EndPnt1 / Ap
+                    ScratchWidth = (ScratchWidth - ScratchLow) * EndPnt1 / Ap
                 End If
                 'Find Width
-                ScratchL = ScratchL * 125 / rc / 2
-                If ScratchL < 1 Then ScratchL = 1
-                iWidth(xIndex) = Format(ScratchL, "0.0")
+                ScratchWidth = ScratchWidth * 125 / rc / 2
+                If ScratchWidth < 1 Then ScratchWidth = 1
+                iWidth(xIndex) = Format(ScratchWidth, "0.0")
 
 
                 'Count the Number of scratches and defects in each zone
                 ' A scratch is long and thin: more than 30 times as long as it is wide, so over
                 ' 30 long, as the width is at least 1.
-                If aL2 > 0 And aL2 > 4 And aL2 > 30 * ScratchL Then
+                If Diameter > 0 And Diameter > 4 And Diameter > 30 * ScratchWidth Then
                     iZSD(xIndex, 2) = 1
                 Else
                     iZSD(xIndex, 2) = 2
@@ -267,7 +267,7 @@ Partial Public Class Main
                         '--------------------------------------------------------------------------
                         '   Zone A: iWidth(xIndex) <= 5 is cat1, IB1>iWidth(xIndex) >5 CAT2
                         '--------------------------------------------------------------------------
-                        If ScratchL <= 5 Then
+                        If ScratchWidth <= 5 Then
                             ASD(1) = ASD(1) + 1
                             iZSD(xIndex, 3) = 1
                         Else
@@ -277,11 +277,11 @@ Partial Public Class Main
                     Else
                         ' A diameter of exactly 1.0, the floor value, falls in no class here. It
                         ' is not counted and keeps flag 0.
-                        If aL2 > 1 And aL2 <= 5 Then
+                        If Diameter > 1 And Diameter <= 5 Then
                             ASD(2) = ASD(2) + 1
                             iZSD(xIndex, 3) = 1
                         End If
-                        If aL2 > 5 Then
+                        If Diameter > 5 Then
                             ASD(3) = ASD(3) + 1
                             iZSD(xIndex, 3) = 1
                         End If
@@ -294,7 +294,7 @@ Partial Public Class Main
                         '   Zone B: iWidth(xIndex) <= 3 is cat1, IB1,  > 3 is CAT2-
                         '--------------------------------------------------------------------------
                         If MMode = 0 Then
-                            If ScratchL <= 3 Then
+                            If ScratchWidth <= 3 Then
                                 BSD(1) = BSD(1) + 1
                                 iZSD(xIndex, 3) = 1
                             Else
@@ -302,7 +302,7 @@ Partial Public Class Main
                                 iZSD(xIndex, 3) = 1
                             End If
                         Else
-                            If ScratchL <= 5 Then
+                            If ScratchWidth <= 5 Then
                                 BSD(1) = BSD(1) + 1
                                 iZSD(xIndex, 3) = 1
                             Else
@@ -313,14 +313,14 @@ Partial Public Class Main
                     Else ' if Defect
                         ' Defects between 1 and 2 are counted in BSD(0) but not flagged, so they
                         ' are drawn blue. A diameter of exactly 5.0 counts in BSD(2) only.
-                        If aL2 > 1 And aL2 < 2 Then
+                        If Diameter > 1 And Diameter < 2 Then
                             BSD(0) = BSD(0) + 1
                         End If
-                        If aL2 >= 2 And aL2 <= 5 Then
+                        If Diameter >= 2 And Diameter <= 5 Then
                             BSD(2) = BSD(2) + 1
                             iZSD(xIndex, 3) = 1
                         End If
-                        If aL2 > 5 Then
+                        If Diameter > 5 Then
                             BSD(3) = BSD(3) + 1
                             iZSD(xIndex, 3) = 1
                         End If
@@ -337,10 +337,10 @@ Partial Public Class Main
                         '--------------------------------------------------------------------------
                         DSD(1) = DSD(1) + 1
                     Else
-                        If aL2 > 1 And aL2 < 10 Then
+                        If Diameter > 1 And Diameter < 10 Then
                             DSD(0) = DSD(0) + 1
                         End If
-                        If aL2 >= 10 Then
+                        If Diameter >= 10 Then
                             iZSD(xIndex, 3) = 1
                             DSD(2) = DSD(2) + 1
                         End If
@@ -350,21 +350,21 @@ Partial Public Class Main
 
             usePen.Dispose()
             usePen = New Pen(Color.Red, 1)
-            Dim lpen As New Pen(Color.Blue, 1)
-            Dim open As New Pen(Color.Orange, 1)
+            Dim bluePen As New Pen(Color.Blue, 1)
+            Dim orangePen As New Pen(Color.Orange, 1)
             'Mark defect with area
             For x = 2 To 478
                 For y = 2 To 638
-                    xPoint = imed1(x, y)
+                    defectNo = imed1(x, y)
                     ' Pixels whose diameter stays at the floor of 1.0 are not drawn. Each pixel is
                     ' drawn as a one-pixel line at column y, row x: orange for zone 4, blue when
                     ' not flagged, red when flagged.
-                    If (imed2(x, y) = 0 And iDia(xPoint) > 1) Then
-                        If iZSD(xPoint, 1) < 5 Then
-                            If iZSD(xPoint, 1) = 4 Then
-                                gPic.DrawLine(open, y, x, y + 1, x)
-                            ElseIf iZSD(xPoint, 3) = 0 Then
-                                gPic.DrawLine(lpen, y, x, y + 1, x)
+                    If (imed2(x, y) = 0 And iDia(defectNo) > 1) Then
+                        If iZSD(defectNo, 1) < 5 Then
+                            If iZSD(defectNo, 1) = 4 Then
+                                gPic.DrawLine(orangePen, y, x, y + 1, x)
+                            ElseIf iZSD(defectNo, 3) = 0 Then
+                                gPic.DrawLine(bluePen, y, x, y + 1, x)
                             Else
                                 gPic.DrawLine(usePen, y, x, y + 1, x)
                             End If
@@ -373,7 +373,7 @@ Partial Public Class Main
 
                 Next y
             Next x
-            lpen.Dispose() : open.Dispose()
+            bluePen.Dispose() : orangePen.Dispose()
             If Report Then
                 '---------------write a abstract of the test to the Form6 for report------------
                 If SSOption > 1 Or bCap Then
@@ -574,8 +574,8 @@ Partial Public Class Main
 
                 ' Text row n is drawn at 45 + 12n. The multi-mode list ends at row 32 (y = 429)
                 ' and the single-mode list at row 30 (y = 405).
-                yStart1 = 45
-                xStart = 12
+                TextTop = 45
+                LineStep = 12
                 font1 = New Font("Tahoma", 8)
                 myfont = New Font("Tahoma", 8, FontStyle.Underline)
 
@@ -585,211 +585,211 @@ Partial Public Class Main
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
 
                 If MMode = 1 Then
-                    cPoint.Y = yStart1 + xStart
+                    cPoint.Y = TextTop + LineStep
                     gPic.DrawString("Acceptance Criteria (for multi-mode fiber)", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 2 * xStart
+                    cPoint.Y = TextTop + 2 * LineStep
                     gPic.DrawString("[Zone A]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 3 * xStart
+                    cPoint.Y = TextTop + 3 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 4 * xStart
+                    cPoint.Y = TextTop + 4 * LineStep
                     TResult = "Width≤5µm: " + iCriteria(34)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 5 * xStart
+                    cPoint.Y = TextTop + 5 * LineStep
                     TResult = "Width>5µm: " + iCriteria(36)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 6 * xStart
+                    cPoint.Y = TextTop + 6 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 7 * xStart
+                    cPoint.Y = TextTop + 7 * LineStep
                     TResult = "dia≤5µm: " + iCriteria(46)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 8 * xStart
+                    cPoint.Y = TextTop + 8 * LineStep
                     TResult = "dia>5µm: " + iCriteria(48)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 9 * xStart
+                    cPoint.Y = TextTop + 9 * LineStep
                     gPic.DrawString("[Zone B]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 10 * xStart
+                    cPoint.Y = TextTop + 10 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 11 * xStart
+                    cPoint.Y = TextTop + 11 * LineStep
                     TResult = "Width≤5µm: " + iCriteria(38)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 12 * xStart
+                    cPoint.Y = TextTop + 12 * LineStep
                     TResult = "Width>5µm: " + iCriteria(40)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 13 * xStart
+                    cPoint.Y = TextTop + 13 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 14 * xStart
+                    cPoint.Y = TextTop + 14 * LineStep
                     TResult = "dia≤2µm: " + iCriteria(50)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 15 * xStart
+                    cPoint.Y = TextTop + 15 * LineStep
                     TResult = "dia 2-5µm: " + iCriteria(52)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 16 * xStart
+                    cPoint.Y = TextTop + 16 * LineStep
                     TResult = "dia>5µm: " + iCriteria(54)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 17 * xStart
+                    cPoint.Y = TextTop + 17 * LineStep
                     gPic.DrawString("[Zone C]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 18 * xStart
+                    cPoint.Y = TextTop + 18 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 19 * xStart
+                    cPoint.Y = TextTop + 19 * LineStep
                     TResult = "Any Size: " + iCriteria(42)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 20 * xStart
+                    cPoint.Y = TextTop + 20 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 21 * xStart
+                    cPoint.Y = TextTop + 21 * LineStep
                     TResult = "Any Size: " + iCriteria(56)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 22 * xStart
+                    cPoint.Y = TextTop + 22 * LineStep
                     gPic.DrawString("[Zone D]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 23 * xStart
+                    cPoint.Y = TextTop + 23 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 24 * xStart
+                    cPoint.Y = TextTop + 24 * LineStep
                     TResult = "Any Size: " + iCriteria(44)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 25 * xStart
+                    cPoint.Y = TextTop + 25 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 26 * xStart
+                    cPoint.Y = TextTop + 26 * LineStep
                     TResult = "dia≥10µm: " + iCriteria(58)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 28 * xStart
+                    cPoint.Y = TextTop + 28 * LineStep
                     gPic.DrawString("Detection Threshold", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 29 * xStart
+                    cPoint.Y = TextTop + 29 * LineStep
                     TResult = "Zone A: " + iCriteria(4)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 30 * xStart
+                    cPoint.Y = TextTop + 30 * LineStep
                     TResult = "Zone B: " + iCriteria(6)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 31 * xStart
+                    cPoint.Y = TextTop + 31 * LineStep
                     TResult = "Zone C: " + iCriteria(8)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 32 * xStart
+                    cPoint.Y = TextTop + 32 * LineStep
                     TResult = "Zone D: " + iCriteria(10)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
                 Else
-                    cPoint.Y = yStart1 + xStart
+                    cPoint.Y = TextTop + LineStep
                     gPic.DrawString("Acceptance Criteria (for single mode fiber)", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 2 * xStart
+                    cPoint.Y = TextTop + 2 * LineStep
                     gPic.DrawString("[Zone A]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 3 * xStart
+                    cPoint.Y = TextTop + 3 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 4 * xStart
+                    cPoint.Y = TextTop + 4 * LineStep
                     TResult = "Any Size: " + iCriteria(12)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 5 * xStart
+                    cPoint.Y = TextTop + 5 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 6 * xStart
+                    cPoint.Y = TextTop + 6 * LineStep
                     TResult = "Any Size: " + iCriteria(22)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 7 * xStart
+                    cPoint.Y = TextTop + 7 * LineStep
                     gPic.DrawString("[Zone B]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 8 * xStart
+                    cPoint.Y = TextTop + 8 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 9 * xStart
+                    cPoint.Y = TextTop + 9 * LineStep
                     TResult = "Width≤3µm: " + iCriteria(14)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 10 * xStart
+                    cPoint.Y = TextTop + 10 * LineStep
                     TResult = "Width>3µm: " + iCriteria(16)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 11 * xStart
+                    cPoint.Y = TextTop + 11 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 12 * xStart
+                    cPoint.Y = TextTop + 12 * LineStep
                     TResult = "dia≤2µm: " + iCriteria(24)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 13 * xStart
+                    cPoint.Y = TextTop + 13 * LineStep
                     TResult = "dia 2-5µm: " + iCriteria(26)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 14 * xStart
+                    cPoint.Y = TextTop + 14 * LineStep
                     TResult = "dia>5µm: " + iCriteria(28)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 15 * xStart
+                    cPoint.Y = TextTop + 15 * LineStep
                     gPic.DrawString("[Zone C]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 16 * xStart
+                    cPoint.Y = TextTop + 16 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 17 * xStart
+                    cPoint.Y = TextTop + 17 * LineStep
                     TResult = "Any Size: " + iCriteria(18)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 18 * xStart
+                    cPoint.Y = TextTop + 18 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 19 * xStart
+                    cPoint.Y = TextTop + 19 * LineStep
                     TResult = "Any Size: " + iCriteria(30)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 20 * xStart
+                    cPoint.Y = TextTop + 20 * LineStep
                     gPic.DrawString("[Zone D]", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 21 * xStart
+                    cPoint.Y = TextTop + 21 * LineStep
                     TResult = "Scratches"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 22 * xStart
+                    cPoint.Y = TextTop + 22 * LineStep
                     TResult = "Any Size: " + iCriteria(20)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 23 * xStart
+                    cPoint.Y = TextTop + 23 * LineStep
                     TResult = "Defects"
                     gPic.DrawString(TResult, myfont, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 24 * xStart
+                    cPoint.Y = TextTop + 24 * LineStep
                     TResult = "dia≥10µm: " + iCriteria(32)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 26 * xStart
+                    cPoint.Y = TextTop + 26 * LineStep
                     gPic.DrawString("Detection Threshold", font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 27 * xStart
+                    cPoint.Y = TextTop + 27 * LineStep
                     TResult = "Zone A: " + iCriteria(2)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 28 * xStart
+                    cPoint.Y = TextTop + 28 * LineStep
                     TResult = "Zone B: " + iCriteria(6)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 29 * xStart
+                    cPoint.Y = TextTop + 29 * LineStep
                     TResult = "Zone C: " + iCriteria(8)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                    cPoint.Y = yStart1 + 30 * xStart
+                    cPoint.Y = TextTop + 30 * LineStep
                     TResult = "Zone D: " + iCriteria(10)
                     gPic.DrawString(TResult, font1, colorBrush, cPoint)
                 End If
 
                 cPoint.X = 520
-                cPoint.Y = yStart1 + xStart
+                cPoint.Y = TextTop + LineStep
                 gPic.DrawString("Test Results", font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 2 * xStart
+                cPoint.Y = TextTop + 2 * LineStep
                 TResult = "[Zone A]"
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 3 * xStart
+                cPoint.Y = TextTop + 3 * LineStep
                 TResult = "Scratches: " & ASD(1)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 4 * xStart
+                cPoint.Y = TextTop + 4 * LineStep
                 TResult = "Defects (dia≤5µm): " & ASD(2)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 5 * xStart
+                cPoint.Y = TextTop + 5 * LineStep
                 TResult = "Defects (dia>5µm): " & ASD(3)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 6 * xStart
+                cPoint.Y = TextTop + 6 * LineStep
                 TResult = "[Zone B]"
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 7 * xStart
+                cPoint.Y = TextTop + 7 * LineStep
                 TResult = "Scratches: " & BSD(1)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 8 * xStart
+                cPoint.Y = TextTop + 8 * LineStep
                 TResult = "Defects (dia 2-5µm): " & BSD(2)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 9 * xStart
+                cPoint.Y = TextTop + 9 * LineStep
                 TResult = "Defects (dia >5µm): " & BSD(3)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 10 * xStart
+                cPoint.Y = TextTop + 10 * LineStep
                 TResult = "[Zone D]"
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 11 * xStart
+                cPoint.Y = TextTop + 11 * LineStep
                 TResult = "Scratches: " & DSD(1)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
-                cPoint.Y = yStart1 + 12 * xStart
+                cPoint.Y = TextTop + 12 * LineStep
                 TResult = "Defects (dia≥10µm): " & DSD(2)
                 gPic.DrawString(TResult, font1, colorBrush, cPoint)
 

@@ -93,10 +93,6 @@ Partial Public Class Main
     'WS_OVERLAPPED 	Creates an overlapped window. 
     'An overlapped window has a title bar and a border. Same as the WS_TILED style.
     Public Const WS_MINIMIZEBOX As Int32 = &H20000 ' has minimize box
-    ''' <summary>
-    ''' The SWP_ flags are bits that are ORed into wFlags. SWP_NOMOVE Or SWP_NOSIZE, which is 3,
-    ''' changes only the Z-order.
-    ''' </summary>
     Public Const WS_MAXIMIZEBOX As Int32 = &H10000 ' has maximize box
     Public Const WS_THICKFRAME As Int32 = &H40000 ' has thick border (for sizing)
 
@@ -107,6 +103,8 @@ Partial Public Class Main
 
     '-------------------------------------- 
     'SetWindowPos() Constants 
+    'The SWP_ flags are bits that are ORed into wFlags. SWP_NOMOVE Or SWP_NOSIZE, which is 3,
+    'changes only the Z-order.
     Public Const SWP_NOMOVE = 2
     'Retains the current position (ignores X and Y parameters). 
 
@@ -126,12 +124,8 @@ Partial Public Class Main
     Public Const HWND_TOPMOST = -1
     Public Const HWND_NOTOPMOST = -2
 
-    ' WIN.INI Constants
+    ' GetSystemMetrics() Constants
     Public Const SM_CYCAPTION = 4
-    ''' <summary>
-    ''' These are index values for GetSystemMetrics, not settings read from WIN.INI. The trailing
-    ''' &amp; makes them Long literals.
-    ''' </summary>
     Public Const SM_CXBORDER = 5&
     Public Const SM_CYBORDER = 6&
     Public Const SM_CYMENU = 15&
@@ -190,14 +184,8 @@ Partial Public Class Main
 
     Private fResize As Boolean
 
-    ''' <summary>
-    ''' Both names are Int32, because in VB.NET one As clause types the whole list.
-    ''' </summary>
     Private fWidth0, fHeight0 As Int32
 
-    ''' <summary>
-    ''' Both are Int32 for the same reason.
-    ''' </summary>
     Private Width0, Height0 As Int32
 
     Public ImageExplore As Boolean = True
@@ -257,8 +245,7 @@ Partial Public Class Main
     ''' </summary>
     Public iZSD(5000, 5) As Int32
     ''' <summary>
-    ''' Each of the three arrays has 5 elements, indexed 0 to 4. In VB.NET the trailing As Int32
-    ''' applies to every name in the list.
+    ''' Each of the three arrays has 5 elements, indexed 0 to 4.
     ''' </summary>
     Private ASD(4), BSD(4), DSD(4) As Int32
 
@@ -272,9 +259,6 @@ Partial Public Class Main
     Private isdiR As Int32 = 0
     Public sumFile As String 'Summary file path
     Public sFileLine As Int32
-    ''' <summary>
-    ''' Report and bSummary are both Boolean.
-    ''' </summary>
     Public Report, bSummary As Boolean
 
     Public bPBar As Boolean = False

@@ -13,35 +13,35 @@ Public Class Form6
 
     Private Sub PictureBox1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         If Main.HLite = 1 Then
-            Dim xtmp As Integer, ctmp As String
-            Dim x As Single
+            Dim defectNo As Integer, zoneName As String
+            Dim factor As Single
             Dim X1, Y1 As Single
             ' One factor scales both axes from control pixels to the 640x480 image, so the image
             ' is assumed to keep its 4:3 shape. For example, a width of 320 gives 2, and a mouse
             ' position of (100, 50) maps to (200, 100).
-            x = 640 / PictureBox1.Width
-            X1 = e.X * x
-            Y1 = e.Y * x
+            factor = 640 / PictureBox1.Width
+            X1 = e.X * factor
+            Y1 = e.Y * factor
 
             If Main.bCount And X1 < 640 And Y1 < 480 And X1 > 0 And Y1 > 0 Then
                 ' The imed1 array is indexed row first, then column. Zero means no defect at that
                 ' pixel; otherwise the value indexes iZSD, iDia and iWidth.
-                xtmp = Main.imed1(Math.Round(Y1, 0), Math.Round(X1, 0))
-                If xtmp > 0 Then
-                    If Main.iZSD(xtmp, 1) = 1 Then
-                        ctmp = "A"
-                    ElseIf Main.iZSD(xtmp, 1) = 2 Then
-                        ctmp = "B"
-                    ElseIf Main.iZSD(xtmp, 1) = 3 Then
-                        ctmp = "D"
-                    ElseIf Main.iZSD(xtmp, 1) = 4 Then
-                        ctmp = "Outside Test Zones"
+                defectNo = Main.imed1(Math.Round(Y1, 0), Math.Round(X1, 0))
+                If defectNo > 0 Then
+                    If Main.iZSD(defectNo, 1) = 1 Then
+                        zoneName = "A"
+                    ElseIf Main.iZSD(defectNo, 1) = 2 Then
+                        zoneName = "B"
+                    ElseIf Main.iZSD(defectNo, 1) = 3 Then
+                        zoneName = "D"
+                    ElseIf Main.iZSD(defectNo, 1) = 4 Then
+                        zoneName = "Outside Test Zones"
                     Else
                         ' Any zone code other than 1 to 4 is reported as zone C.
-                        ctmp = "C"
+                        zoneName = "C"
                     End If
 
-                    MSG = "Diameter=" & Main.iDia(xtmp) & "µm Width=" & Main.iWidth(xtmp) & "µm Zone=" & ctmp
+                    MSG = "Diameter=" & Main.iDia(defectNo) & "µm Width=" & Main.iWidth(defectNo) & "µm Zone=" & zoneName
                     Status.Visible = True
                     Status.Text = MSG
                 Else

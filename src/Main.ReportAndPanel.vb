@@ -111,7 +111,7 @@ Partial Public Class Main
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         Dim Xc1, Yc1 As Single
         Dim k As Integer
-        Dim kZ As String
+        Dim zoneName As String
         Xc1 = 640 / PictureBox1.Width
         Yc1 = Xc1 * e.X
         Xc1 = Xc1 * e.Y
@@ -138,15 +138,15 @@ Partial Public Class Main
         End If
         ' Codes map 1 to A, 2 to B and 3 to D; 4, 5 and any other value show as C.
         If iZSD(k, 1) = 1 Then
-            kZ = "A"
+            zoneName = "A"
         ElseIf iZSD(k, 1) = 2 Then
-            kZ = "B"
+            zoneName = "B"
         ElseIf iZSD(k, 1) = 3 Then
-            kZ = "D"
+            zoneName = "D"
         Else
-            kZ = "C"
+            zoneName = "C"
         End If
-        ToolStripStatusLabel1.Text = "Diameter=" & iDia(k) & "µm Width=" & iWidth(k) & "µm Zone=" & kZ
+        ToolStripStatusLabel1.Text = "Diameter=" & iDia(k) & "µm Width=" & iWidth(k) & "µm Zone=" & zoneName
     End Sub
 
     ''' <summary>

@@ -367,7 +367,7 @@ Partial Public Class Main
         Avgi = Avgi / ti
         Avgc = Avgc / ta
         Avgv = Avgv / tc
-        ' Rows stop at 478 and columns at 638 so that P + 1 and Q + 1 stay inside the 480 imageBytes 640
+        ' Rows stop at 478 and columns at 638 so that P + 1 and Q + 1 stay inside the 480 x 640
         ' arrays.
         For P = 1 To 478
             For Q = 1 To 638

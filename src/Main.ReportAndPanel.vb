@@ -13,18 +13,18 @@ Partial Public Class Main
     ''' x is the image row (0..478 accepted) and y is the column (0..638).
     ''' </summary>
     Private Function PSize(ByVal x As Integer, ByVal y As Integer, ByVal k As Integer) As Integer
-        Dim xypow, Zin, Xout, ZIn2, ZOut2, ZIn3, zOut3 As Integer
+        Dim xypow, Zin, Zout, ZIn2, ZOut2, ZIn3, zOut3 As Integer
         ' Zone radii scale with rc over a base of 125. With rc = 125 the squared limits are 625
         ' (radius 25), 14400 (120), 16900 (130) and 62500 (250). Squares are compared, so no
         ' square root is needed.
         Zin = Int(rc * 25 / 125)
         ZIn2 = Zin * Zin
-        Xout = Int(rc * 120 / 125)
-        ZOut2 = Xout * Xout
+        Zout = Int(rc * 120 / 125)
+        ZOut2 = Zout * Zout
         Zin = Int(rc * 130 / 125)
         ZIn3 = Zin * Zin
-        Xout = Int(rc * 250 / 125)
-        zOut3 = Xout * Xout
+        Zout = Int(rc * 250 / 125)
+        zOut3 = Zout * Zout
         ' iP counts every call, including the ones rejected below. After 1000 calls the function
         ' returns 0, which caps recursion depth and leaves the remaining pixels uncounted.
         iP = iP + 1
